@@ -1,0 +1,26 @@
+''' <summary>
+''' Bit flags: 1 top-left, 2 top-right, 4 bottom-left, 8 bottom-right; each combined member is their
+''' sum, e.g. 5 = 1 + 4.
+''' </summary>
+Public Enum CurveCorners
+    None = 0
+    TopLeft = 1
+    TopRight = 2
+    TopLeft_TopRight = 3
+    BottomLeft = 4
+    TopLeft_BottomLeft = 5
+    TopRight_BottomLeft = 6
+    TopLeft_TopRight_BottomLeft = 7
+    BottomRight = 8
+    BottomRight_TopLeft = 9
+    BottomRight_TopRight = 10
+    BottomRight_TopLeft_TopRight = 11
+    BottomRight_BottomLeft = 12
+    BottomRight_TopLeft_BottomLeft = 13
+    BottomRight_TopRight_BottomLeft = 14
+    All = 15
+End Enum
+Public Enum Orientation
+    Landscape
+    Portrait
+End Enum
