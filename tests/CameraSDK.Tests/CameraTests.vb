@@ -1,0 +1,54 @@
+Imports System.Drawing
+Imports System.IO
+Imports PELLAVAN.CameraSDK
+
+Public Class CameraTests
+    ' As frmPic does: start, enumerate (the list arrives through DeviceListEventArgs), connect to
+    ' the listed name (handed back through ConnectionEventArgs) and release a shot to a file.
+    <Fact>
+    Public Sub EnumeratesConnectsAndTakesAShot()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim scene As String = Path.Combine(dir, "scene.png")
+        Using bmp As New Bitmap(40, 20)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.Red)
+                g.FillRectangle(Brushes.Blue, 10, 5, 20, 10)
+            End Using
+            bmp.Save(scene, Imaging.ImageFormat.Png)
+        End Using
+        Environment.SetEnvironmentVariable("PELLAVAN_CAMERA_SCENE", scene)
+        Dim camera As New Camera()
+        Dim names As List(Of String) = Nothing
+        Dim connectedName As String = Nothing
+        AddHandler camera.DevicesEnumerated, Sub(s, e) names = e.DeviceNames
+        AddHandler camera.Connected, Sub(s, e) connectedName = e.CameraName
+        Assert.True(camera.StartSDK())
+        camera.GetDevices()
+        Assert.Single(names)
+        camera.Connect(names(0))
+        Assert.Equal(names(0), connectedName)
+        camera.ZoomPos = 2
+        Dim shot As String = Path.Combine(dir, "shot.jpg")
+        camera.AsyncRelease(shot)
+        For i As Integer = 1 To 100
+            If File.Exists(shot) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Using img As New Bitmap(shot)
+            Assert.Equal(New Size(40, 20), img.Size)
+            ' Zoom 2 keeps the centre: the blue square fills the shot's middle and its corners.
+            Assert.True(img.GetPixel(1, 1).B > 200)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectFailsForAnUnknownName()
+        Dim camera As New Camera()
+        Dim failed As String = Nothing
+        AddHandler camera.ConnectionFailed, Sub(s, e) failed = e.CameraName
+        camera.StartSDK()
+        camera.Connect("No such camera")
+        Assert.Equal("No such camera", failed)
+    End Sub
+End Class
