@@ -823,4 +823,16 @@ Public Class frmMain
         End If
     End Sub
 
+    Private Sub Init_frmMain()
+        Page1.Location = New Point(0, 0)
+        Page2.Location = Page1.Location
+        Page3.Location = Page1.Location
+        Page4.Location = Page1.Location
+        Page1.Visible = True
+        Page2.Visible = False
+        Page3.Visible = False
+        Page4.Visible = False
+        Me.ClientSize = New Size(Page1.Right + 2, Button1.Bottom + 7)
+    End Sub
+
 End Class

@@ -1,5 +1,4 @@
 Imports System.Drawing.Imaging
-Imports System.Windows.Forms
 Imports System.Drawing.Design
 Imports System.Drawing
 Imports System.ComponentModel

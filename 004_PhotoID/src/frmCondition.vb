@@ -64,8 +64,8 @@ Public Class frmCondition
             objElement.ForeColor = uText.ForeColor
             objElement.Font = uText.Font
             ' Set element specific properties
-            objElement.uProperties.TextAlign = objElement.uProperties.TextAlign
-            objElement.uProperties.TextAllCaps = objElement.uProperties.TextAllCaps
+            objElement.uProperties.TextAlign = uText.uProperties.TextAlign
+            objElement.uProperties.TextAllCaps = uText.uProperties.TextAllCaps
             objElement.uProperties.Angle = uText.uProperties.Angle
         ElseIf sType = "Shap" Then
             objElement = New essiShape

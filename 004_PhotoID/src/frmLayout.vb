@@ -20,8 +20,6 @@ Public Class frmLayout
     Private m_essiText As essiText
     Private m_essiImage As essiImage
 
-    Private Const SRCCOPY As Integer = &HCC0020
-    Private Declare Auto Function BitBlt Lib "gdi32.dll" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
     Private Sub frmLayout_ControlAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles Me.ControlAdded
         ' Panels and unnamed controls get no click handler. VB And does not short-circuit, so both
@@ -409,14 +407,9 @@ Public Class frmLayout
         '' Create a bitmap whose dimensions are those
         '' of the form's client area
         Dim bitmap1 As New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height, g)
-        Dim g1 As Graphics = Graphics.FromImage(bitmap1)
-        Dim h1 As IntPtr = g1.GetHdc()
-        Dim h2 As IntPtr = g.GetHdc()
-        BitBlt(h1, 0, 0, Me.ClientSize.Width, Me.ClientSize.Height, h2, 0, 0, SRCCOPY)
-        ' Both device contexts must be released before bitmap1 is used again through GDI+, because
-        ' GetHdc locks each Graphics until then.
-        g.ReleaseHdc(h2)
-        g1.ReleaseHdc(h1)
+        g.Dispose()
+        '' The face and its elements paint themselves into the bitmap (no copy from the screen)
+        Me.DrawToBitmap(bitmap1, New Rectangle(0, 0, bitmap1.Width, bitmap1.Height))
         '' Save the Bitmap to a file
         bitmap1.Save(strSavePath)
         bitmap1.Dispose()

@@ -150,7 +150,7 @@ Public Class frmMain
                 gridDB1.DataSource = Nothing
             ElseIf lProperties.DBMode = "Custom" Then
                 ' Custom data is loaded once. daDBCustom stays Nothing until the first load.
-                If IsNothing(daDBCustom) Then GetCustomData("Select * From tblWELTEVEL")
+                If IsNothing(daDBCustom) Then GetCustomData("Select * From tblESSI")
             ElseIf lProperties.DBMode = "ODBC" Then
                 ' Data is fetched again only when the current select text differs from the table
                 ' query. Reopening the panel keeps loaded rows, unsaved edits and the filter.
@@ -163,6 +163,7 @@ Public Class frmMain
             GroupBox1.Enabled = If(lProperties.DBMode = "None", False, True)
             gridDB1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             ReduceLargeColumns()
+            doRecordCount()
         ElseIf gIsLoading = False Then
             UpdateDBGrid()
         End If
@@ -310,6 +311,7 @@ Public Class frmMain
     Private Sub btnSearchRefresh_Click(sender As System.Object, e As System.EventArgs) Handles btnSearchRefresh.Click
         If txtFilter.Text.Length = 0 Then
             ClearFilters()
+            doRecordCount()
         Else
             doFilter()
         End If

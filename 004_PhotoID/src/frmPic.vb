@@ -63,9 +63,9 @@ Public Class frmPic
             dsCam.LoadXML("Equipment", True)
             If gCam.Contains("Front") Then
                 ' The element's control name is the text after the last "." in gCam.
-                m_Cam = DirectCast(gFormFront.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), mivaTec)
+                m_Cam = DirectCast(gFormFront.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), essiCam)
             Else
-                m_Cam = DirectCast(gFormBack.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), mivaTec)
+                m_Cam = DirectCast(gFormBack.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), essiCam)
             End If
             camera = New PELLAVAN.CameraSDK.Camera
             ' Configure to receive events.
@@ -87,7 +87,7 @@ Public Class frmPic
 
         ' For any angle other than None or R_180 the element is shown turned a quarter, so the
         ' ratio is inverted.
-        If m_Cam.uProperties.Angle = mivaTec.ImgRotation.None Or m_Cam.uProperties.Angle = mivaTec.ImgRotation.R_180 Then
+        If m_Cam.uProperties.Angle = essiCam.ImgRotation.None Or m_Cam.uProperties.Angle = essiCam.ImgRotation.R_180 Then
             dPnlRatio = m_Cam.uProperties.ElementSize.Width / m_Cam.uProperties.ElementSize.Height
         Else
             dPnlRatio = m_Cam.uProperties.ElementSize.Height / m_Cam.uProperties.ElementSize.Width
@@ -300,12 +300,12 @@ Public Class frmPic
     End Sub
 
     Private Function getTempFileName() As String
-        ' The next name depends on whether the current one contains "1" or "2"; any other name
+        ' The next name depends on whether the current file name contains "1" or "2"; any other name
         ' gives gTempImg1. An old file is deleted so CamSnap's size check starts from nothing.
         ' Failures to delete are ignored.
-        If strTempFile.Contains("1") Then
+        If Path.GetFileName(strTempFile).Contains("1") Then
             strTempFile = gTempImg2
-        ElseIf strTempFile.Contains("2") Then
+        ElseIf Path.GetFileName(strTempFile).Contains("2") Then
             strTempFile = gTempImg3
         Else
             strTempFile = gTempImg1
@@ -383,6 +383,20 @@ Public Class frmPic
         End If
         Return True
     End Function
+
+    Private Sub picCam_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' A left press starts a pan from this point of the image; MouseMove scrolls by the drag.
+        If e.Button = Windows.Forms.MouseButtons.Left Then m_PanPoint = e.Location
+    End Sub
+
+    Private Sub LoadDeviceList()
+        ' The devices of Equipment.lst in stored order, then the file choice.
+        cboDevices.Items.Clear()
+        For Each row As DataRow In dsCam.GetDataTable().Rows
+            cboDevices.Items.Add(row("Key"))
+        Next
+        cboDevices.Items.Add("From file...")
+    End Sub
 
     Private Sub picCam_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picCam.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -467,7 +481,7 @@ Public Class frmPic
 
     Dim m_Zoom As Integer = -1
     Dim m_ZoomMax As Integer = -1
-    Dim m_Cam As mivaTec
+    Dim m_Cam As essiCam
     Dim m_ResultImage As String = ""
     Private m_PanPoint As New Point
     Private m_FreezeFrame As Boolean = False

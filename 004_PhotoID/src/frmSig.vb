@@ -179,12 +179,12 @@ Public Class frmSig
         Dim rect As New Rectangle(0, 0, imgWidth, imgHeight)
         Dim bmpData As BitmapData = bmp.LockBits(rect, ImageLockMode.WriteOnly, PixelFormat.Format8bppIndexed)
         Dim pixels As IntPtr = bmpData.Scan0
-        Dim pBits As Integer
+        Dim pBits As IntPtr
         ' A negative stride means a bottom-up buffer, so the copy starts at its lowest address.
         If bmpData.Stride > 0 Then
-            pBits = pixels.ToInt32()
+            pBits = pixels
         Else
-            pBits = pixels.ToInt32() + bmpData.Stride * (imgHeight - 1)
+            pBits = IntPtr.Add(pixels, bmpData.Stride * (imgHeight - 1))
         End If
 
         ' Rows are padded to 4 bytes, e.g. width 501 gives stride 504, so indexing uses stride,
@@ -205,7 +205,7 @@ Public Class frmSig
             Next
         Next
 
-        Win32API.CopyArrayTo(pBits, bits, imgHeight * stride)
+        Marshal.Copy(bits, 0, pBits, imgHeight * stride)
         bmp.UnlockBits(bmpData)
 
         bmp.Save(filename, ImageFormat.Gif)
@@ -244,11 +244,11 @@ Public Class frmSig
     End Sub
 
     Private Function getTempFileName() As String
-        ' Rotates through three temp paths by whether the current one contains "1" or "2". When
+        ' Rotates through three temp paths by whether the current file name contains "1" or "2". When
         ' empty, it starts at gTempImg1.
-        If m_TempImg.Contains("1") Then
+        If IO.Path.GetFileName(m_TempImg).Contains("1") Then
             m_TempImg = gTempImg2
-        ElseIf m_TempImg.Contains("2") Then
+        ElseIf IO.Path.GetFileName(m_TempImg).Contains("2") Then
             m_TempImg = gTempImg3
         Else
             m_TempImg = gTempImg1
@@ -262,11 +262,5 @@ Public Class frmSig
 
         Return m_TempImg
     End Function
-
-    Public Class Win32API
-        <DllImport("KERNEL32.DLL", EntryPoint:="RtlMoveMemory", SetLastError:=True, CharSet:=CharSet.Auto, ExactSpelling:=True, CallingConvention:=CallingConvention.StdCall)> _
-        Public Shared Sub CopyArrayTo(<[In](), MarshalAs(UnmanagedType.I4)> ByVal hpvDest As Integer, <[In](), Out()> ByVal hpvSource() As Byte, ByVal cbCopy As Integer)
-        End Sub
-    End Class
 
 End Class

@@ -148,6 +148,7 @@ Module modDB
         Try
             ' For "C:\data\rows.txt", the folder "C:\data" becomes the Jet text data source and
             ' "rows.txt" becomes the table name.
+            TextFile = TextFile.Replace(IO.Path.DirectorySeparatorChar, "\"c)
             Dim iPos = InStrRev(TextFile, "\", , CompareMethod.Binary)
             Dim sFilename = Right(TextFile, Len(TextFile) - iPos)
             Dim sFolder = Left(TextFile, Len(TextFile) - Len(sFilename) - 1)

@@ -93,9 +93,9 @@ Module modLayout
             End If
 
             My.Computer.FileSystem.CopyDirectory(frmMain.tssWorkspace.Text & gCurrLayout & "_images", frmMain.tssWorkspace.Text & LayoutName & "_images", True)
-            ' The images folder holds an entry named after the layout, and it is renamed to match.
-            ' If that entry is missing this throws, and the failure message is shown.
-            My.Computer.FileSystem.RenameFile(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout, LayoutName)
+            ' The images folder holds the custom database named after the layout (loadCustomFields),
+            ' and it is renamed to match; a layout without one has nothing to rename.
+            If File.Exists(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout) Then My.Computer.FileSystem.RenameFile(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout, LayoutName)
 
 
             ' LoadLayout sets gCurrLayout from gLayout2Open, so the SaveLayout that follows writes
@@ -196,32 +196,32 @@ Module modLayout
                 If ctrlChild.Name <> "" Then
                     Dim strType As String = Left(ctrlChild.Name, 4)
                     If strType = "Text" Then
-                        Dim ctrlText As New weltevelText
-                        ctrlText = CType(ctrlChild, weltevelText)
+                        Dim ctrlText As New essiText
+                        ctrlText = CType(ctrlChild, essiText)
                         SaveTextControl("Front.Text.", ctrlText)
                     ElseIf strType = "Shap" Then
-                        Dim ctrlShape As New weltevelShape
-                        ctrlShape = CType(ctrlChild, weltevelShape)
+                        Dim ctrlShape As New essiShape
+                        ctrlShape = CType(ctrlChild, essiShape)
                         SaveShapeControl("Front.Shap.", ctrlShape)
                     ElseIf strType = "Barc" Then
-                        Dim ctrlBarcode As New weltevelBarcode
-                        ctrlBarcode = CType(ctrlChild, weltevelBarcode)
+                        Dim ctrlBarcode As New essiBarcode
+                        ctrlBarcode = CType(ctrlChild, essiBarcode)
                         SaveBarcodeControl("Front.Barc.", ctrlBarcode)
                     ElseIf strType = "Imag" Then
-                        Dim ctrlImage As New weltevelImage
-                        ctrlImage = CType(ctrlChild, weltevelImage)
+                        Dim ctrlImage As New essiImage
+                        ctrlImage = CType(ctrlChild, essiImage)
                         SaveImageControl("Front.Imag.", ctrlImage)
                     ElseIf strType = "Came" Then
-                        Dim ctrlCam As New weltevelCam
-                        ctrlCam = CType(ctrlChild, weltevelCam)
+                        Dim ctrlCam As New essiCam
+                        ctrlCam = CType(ctrlChild, essiCam)
                         SaveCamControl("Front.Came.", ctrlCam)
                     ElseIf strType = "Rich" Then
-                        Dim ctrlRTB As New weltevelRTB
-                        ctrlRTB = CType(ctrlChild, weltevelRTB)
+                        Dim ctrlRTB As New essiRTB
+                        ctrlRTB = CType(ctrlChild, essiRTB)
                         SaveRTBControl("Front.Rich.", ctrlRTB)
                     ElseIf strType = "Sign" Then
-                        Dim ctrlSig As New weltevelSig
-                        ctrlSig = CType(ctrlChild, weltevelSig)
+                        Dim ctrlSig As New essiSig
+                        ctrlSig = CType(ctrlChild, essiSig)
                         SaveSigControl("Front.Sign.", ctrlSig)
                     End If
                 End If
@@ -242,32 +242,32 @@ Module modLayout
                     If ctrlChild.Name <> "" Then
                         Dim strType As String = Left(ctrlChild.Name, 4)
                         If strType = "Text" Then
-                            Dim ctrlText As New weltevelText
-                            ctrlText = CType(ctrlChild, weltevelText)
+                            Dim ctrlText As New essiText
+                            ctrlText = CType(ctrlChild, essiText)
                             SaveTextControl("Back.Text.", ctrlText)
                         ElseIf strType = "Shap" Then
-                            Dim ctrlShape As New weltevelShape
-                            ctrlShape = CType(ctrlChild, weltevelShape)
+                            Dim ctrlShape As New essiShape
+                            ctrlShape = CType(ctrlChild, essiShape)
                             SaveShapeControl("Back.Shap.", ctrlShape)
                         ElseIf strType = "Barc" Then
-                            Dim ctrlBarcode As New weltevelBarcode
-                            ctrlBarcode = CType(ctrlChild, weltevelBarcode)
+                            Dim ctrlBarcode As New essiBarcode
+                            ctrlBarcode = CType(ctrlChild, essiBarcode)
                             SaveBarcodeControl("Back.Barc.", ctrlBarcode)
                         ElseIf strType = "Imag" Then
-                            Dim ctrlImage As New weltevelImage
-                            ctrlImage = CType(ctrlChild, weltevelImage)
+                            Dim ctrlImage As New essiImage
+                            ctrlImage = CType(ctrlChild, essiImage)
                             SaveImageControl("Back.Imag.", ctrlImage)
                         ElseIf strType = "Came" Then
-                            Dim ctrlCam As New weltevelCam
-                            ctrlCam = CType(ctrlChild, weltevelCam)
+                            Dim ctrlCam As New essiCam
+                            ctrlCam = CType(ctrlChild, essiCam)
                             SaveCamControl("Back.Came.", ctrlCam)
                         ElseIf strType = "Rich" Then
-                            Dim ctrlRTB As New weltevelRTB
-                            ctrlRTB = CType(ctrlChild, weltevelRTB)
+                            Dim ctrlRTB As New essiRTB
+                            ctrlRTB = CType(ctrlChild, essiRTB)
                             SaveRTBControl("Back.Rich.", ctrlRTB)
                         ElseIf strType = "Sign" Then
-                            Dim ctrlSig As New weltevelSig
-                            ctrlSig = CType(ctrlChild, weltevelSig)
+                            Dim ctrlSig As New essiSig
+                            ctrlSig = CType(ctrlChild, essiSig)
                             SaveSigControl("Back.Sign.", ctrlSig)
                         End If
                     End If
@@ -293,7 +293,7 @@ Module modLayout
     ''' Writes 10 keys. LoadLayout steps 10 rows per Text element, so adding or removing a key here
     ''' needs the same change there.
     ''' </summary>
-    Private Sub SaveTextControl(ByVal strFace As String, ByVal ctrlText As weltevelText)
+    Private Sub SaveTextControl(ByVal strFace As String, ByVal ctrlText As essiText)
         g_xmlLayout(strFace & ctrlText.Name & ".Location") = CStr(ctrlText.Location.X) & "," & CStr(ctrlText.Location.Y)
         g_xmlLayout(strFace & ctrlText.Name & ".ElementSize") = CStr(ctrlText.Size.Width) & "," & CStr(ctrlText.Size.Height)
         g_xmlLayout(strFace & ctrlText.Name & ".Text") = ctrlText.uProperties.Text
@@ -308,7 +308,7 @@ Module modLayout
     ''' <summary>
     ''' Writes 10 keys, matching the step of 10 for Shap in LoadLayout.
     ''' </summary>
-    Private Sub SaveShapeControl(ByVal strFace As String, ByVal ctrlShape As weltevelShape)
+    Private Sub SaveShapeControl(ByVal strFace As String, ByVal ctrlShape As essiShape)
         g_xmlLayout(strFace & ctrlShape.Name & ".Location") = CStr(ctrlShape.Location.X) & "," & CStr(ctrlShape.Location.Y)
         g_xmlLayout(strFace & ctrlShape.Name & ".ElementSize") = CStr(ctrlShape.Size.Width) & "," & CStr(ctrlShape.Size.Height)
         g_xmlLayout(strFace & ctrlShape.Name & ".BackColor") = CStr(ctrlShape.uProperties.BackColor.ToArgb)
@@ -323,7 +323,7 @@ Module modLayout
     ''' <summary>
     ''' Writes 5 keys, matching the step of 5 for Barc in LoadLayout.
     ''' </summary>
-    Private Sub SaveBarcodeControl(ByVal strFace As String, ByVal ctrlBarcode As weltevelBarcode)
+    Private Sub SaveBarcodeControl(ByVal strFace As String, ByVal ctrlBarcode As essiBarcode)
         g_xmlLayout(strFace & ctrlBarcode.Name & ".Location") = CStr(ctrlBarcode.Location.X) & "," & CStr(ctrlBarcode.Location.Y)
         g_xmlLayout(strFace & ctrlBarcode.Name & ".ElementSize") = CStr(ctrlBarcode.Size.Width) & "," & CStr(ctrlBarcode.Size.Height)
         g_xmlLayout(strFace & ctrlBarcode.Name & ".Angle") = CInt(ctrlBarcode.uProperties.Angle)
@@ -334,7 +334,7 @@ Module modLayout
     ''' Writes 5 keys, matching the step of 5 for Imag in LoadLayout. ImageFile is written as an
     ''' empty string when there is no image, so the count is always 5.
     ''' </summary>
-    Private Sub SaveImageControl(ByVal strFace As String, ByVal ctrlImage As weltevelImage)
+    Private Sub SaveImageControl(ByVal strFace As String, ByVal ctrlImage As essiImage)
         g_xmlLayout(strFace & ctrlImage.Name & ".Location") = CStr(ctrlImage.Location.X) & "," & CStr(ctrlImage.Location.Y)
         g_xmlLayout(strFace & ctrlImage.Name & ".ElementSize") = CStr(ctrlImage.Size.Width) & "," & CStr(ctrlImage.Size.Height)
         g_xmlLayout(strFace & ctrlImage.Name & ".Angle") = CInt(ctrlImage.uProperties.Angle)
@@ -348,7 +348,7 @@ Module modLayout
     ''' <summary>
     ''' Writes 5 keys, matching the step of 5 for Came in LoadLayout.
     ''' </summary>
-    Private Sub SaveCamControl(ByVal strFace As String, ByVal ctrlCam As weltevelCam)
+    Private Sub SaveCamControl(ByVal strFace As String, ByVal ctrlCam As essiCam)
         g_xmlLayout(strFace & ctrlCam.Name & ".Location") = CStr(ctrlCam.Location.X) & "," & CStr(ctrlCam.Location.Y)
         g_xmlLayout(strFace & ctrlCam.Name & ".ElementSize") = CStr(ctrlCam.Size.Width) & "," & CStr(ctrlCam.Size.Height)
         g_xmlLayout(strFace & ctrlCam.Name & ".Angle") = CInt(ctrlCam.uProperties.Angle)
@@ -358,7 +358,7 @@ Module modLayout
     ''' <summary>
     ''' Writes 3 keys, matching the step of 3 for Rich in LoadLayout.
     ''' </summary>
-    Private Sub SaveRTBControl(ByVal strFace As String, ByVal ctrlRTB As weltevelRTB)
+    Private Sub SaveRTBControl(ByVal strFace As String, ByVal ctrlRTB As essiRTB)
         g_xmlLayout(strFace & ctrlRTB.Name & ".Location") = CStr(ctrlRTB.Location.X) & "," & CStr(ctrlRTB.Location.Y)
         g_xmlLayout(strFace & ctrlRTB.Name & ".ElementSize") = CStr(ctrlRTB.Size.Width) & "," & CStr(ctrlRTB.Size.Height)
         g_xmlLayout(strFace & ctrlRTB.Name & ".ElementValue") = ctrlRTB.Rtf
@@ -366,7 +366,7 @@ Module modLayout
     ''' <summary>
     ''' Writes 5 keys, matching the step of 5 for Sign in LoadLayout.
     ''' </summary>
-    Private Sub SaveSigControl(ByVal strFace As String, ByVal ctrlSig As weltevelSig)
+    Private Sub SaveSigControl(ByVal strFace As String, ByVal ctrlSig As essiSig)
         g_xmlLayout(strFace & ctrlSig.Name & ".Location") = CStr(ctrlSig.Location.X) & "," & CStr(ctrlSig.Location.Y)
         g_xmlLayout(strFace & ctrlSig.Name & ".ElementSize") = CStr(ctrlSig.Size.Width) & "," & CStr(ctrlSig.Size.Height)
         g_xmlLayout(strFace & ctrlSig.Name & ".Angle") = CInt(ctrlSig.uProperties.Angle)

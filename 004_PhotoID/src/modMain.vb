@@ -23,6 +23,9 @@ Module modMain
     Public gTempImg2 As String
     Public gTempImg3 As String
     Public gMagneticStripe As MagneticValues
+    Public gSecPath As String = ""
+    Public gUserName As String = ""
+    Public gUserRoll As Integer = 1
 
     Structure MagneticValues
         Dim Track1 As String
@@ -94,8 +97,8 @@ Module modMain
 
 
             gLayout2Open = myConfig.Item("Layout")
-            If gCurrLayout <> "" Then
-                If File.Exists(gWorkspace & gCurrLayout & ".layout") = False Then
+            If gLayout2Open <> "" Then
+                If File.Exists(gWorkspace & gLayout2Open & ".layout") = False Then
                     gLayout2Open = ""
                 End If
             End If
@@ -120,6 +123,28 @@ Module modMain
         gMagneticStripe.Track3 = ""
 
     End Sub
+
+    ''' <summary>
+    ''' The workspace's user list gSecPath is a text file with one "name|role" a line. The signed-in
+    ''' user gets the listed role; without the file every user has role 1 (design). A file that
+    ''' does not list the user fails the check.
+    ''' </summary>
+    Function SecurityChecked() As Boolean
+        gUserName = Environment.UserName
+        If File.Exists(gSecPath) = False Then
+            gUserRoll = 1
+            Return True
+        End If
+        For Each strLine As String In File.ReadAllLines(gSecPath)
+            Dim strUser() As String = strLine.Split("|"c)
+            If strUser.Length = 2 AndAlso String.Compare(strUser(0).Trim, gUserName, True) = 0 Then
+                ' A role that is not a number gives 0, which only issues.
+                gUserRoll = CInt(Val(strUser(1)))
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     Sub LoadXMLConfig()
         Try

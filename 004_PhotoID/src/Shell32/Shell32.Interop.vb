@@ -25,4 +25,13 @@ Public Interface Folder
     Sub CopyHere(<[In], MarshalAs(UnmanagedType.Struct)> vItem As Object,
                  <[In], [Optional], MarshalAs(UnmanagedType.Struct)> vOptions As Object)
 End Interface
+
+''' <summary>
+''' The items that Folder.Items returns. No caller reads them here.
+''' </summary>
+<ComImport(),
+Guid("744129E0-CBE5-11CE-8350-444553540000"),
+TypeIdentifier()>
+Public Interface FolderItems
+End Interface
 End Namespace

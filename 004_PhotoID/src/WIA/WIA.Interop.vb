@@ -28,6 +28,37 @@ Namespace Global.WIA
             <[In]> Optional CancelError As Boolean = False) As <MarshalAs(UnmanagedType.Interface)> ImageFile
     End Interface
 
+    ''' <summary>
+    ''' The interface of the CommonDialog class: ScanAcquireImage creates the object from the class's
+    ''' CLSID and calls it through ICommonDialog.
+    ''' </summary>
+    <ComImport(),
+    Guid("B4760F13-D9F3-4DF8-94B5-D225F86EE9A1"),
+    CoClass(GetType(Object)),
+    TypeIdentifier()>
+    Public Interface CommonDialog
+        Inherits ICommonDialog
+    End Interface
+
+    <ComImport(),
+    TypeIdentifier(),
+    Guid("F4243B65-3F63-4D99-93CD-86B6D62C5EB2")>
+    Public Interface IImageFile
+        ''' <summary>
+        ''' Writes the image in its own format; the file must not exist yet.
+        ''' </summary>
+        <DispId(&H13)>
+        Sub SaveFile(<[In], MarshalAs(UnmanagedType.BStr)> Filename As String)
+    End Interface
+
+    <ComImport(),
+    Guid("F4243B65-3F63-4D99-93CD-86B6D62C5EB2"),
+    CoClass(GetType(Object)),
+    TypeIdentifier()>
+    Public Interface ImageFile
+        Inherits IImageFile
+    End Interface
+
     <Guid("E1FCB780-C848-4076-9637-7609156F47A2"),
     TypeIdentifier("94a0e92d-43c0-494e-ac29-fd45948a5221", "WIA.WiaDeviceType")>
     Public Enum WiaDeviceType

@@ -1,0 +1,18 @@
+Imports System.Drawing.Printing
+
+Partial Class essiRTB
+
+    ''' <summary>
+    ''' Prints the rich text into the page at the control's place. EM_FORMATRANGE is a Windows
+    ''' message, so the control draws itself into a bitmap of its size, which goes onto the page.
+    ''' Returns the index after the last character printed.
+    ''' </summary>
+    Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
+        Using bmp As New Bitmap(Me.Width, Me.Height)
+            Me.DrawToBitmap(bmp, New Rectangle(0, 0, Me.Width, Me.Height))
+            e.Graphics.DrawImage(bmp, Me.Left, Me.Top, Me.Width, Me.Height)
+        End Using
+        Return charTo
+    End Function
+
+End Class
