@@ -134,7 +134,7 @@ Public Class frmRender
             Me.Controls(i).Dispose()
         Next
         For Each ctl As Control In m_Face.Controls
-            Dim sType As String = Left(ctl.Name, 4)
+            Dim sType As String = Strings.Left(ctl.Name, 4)
             Dim copy As Object
             Select Case sType
                 Case "Text", "Shap", "Barc", "Imag", "Came", "Rich", "Sign"
@@ -146,7 +146,13 @@ Public Class frmRender
             CopyProperties(ctl, copy)
             If sType = "Rich" Then copy.Rtf = CType(ctl, essiRTB).Rtf
             If sType = "Imag" Then copy.Image = CObj(ctl).Image
+
+            ApplyConditions(gCurrLayout & "\" & m_Face.Text & "\" & ctl.Name, copy)
+            If sType = "Text" Then copy.uProperties.Text = FillTags(copy.uProperties.Text)
+            If sType = "Barc" Then copy.uProperties.ElementText = FillTags(copy.uProperties.ElementText)
+            If sType = "Rich" Then FillRichTags(copy)
             If sType = "Came" Or sType = "Sign" Then
+                ' The record's photo or signature, turned as the layer shows its frame.
                 Dim sPic As String = If(sType = "Came", m_CamPic, m_SigPic)
                 If sPic = "" Then
                     Dim found As Boolean
@@ -154,18 +160,17 @@ Public Class frmRender
                     If sPic <> "" Then sPic = ImagesFolder() & sPic
                 End If
                 Dim img As Image = LoadPicture(sPic)
-                If Not img Is Nothing Then copy.Image = img
+                If Not img Is Nothing Then
+                    img.RotateFlip(CType(CInt(copy.uProperties.Angle), RotateFlipType))
+                    copy.Image = img
+                End If
             End If
-
-            ApplyConditions(gCurrLayout & "\" & m_Face.Text & "\" & ctl.Name, copy)
-            If sType = "Text" Then copy.uProperties.Text = FillTags(copy.uProperties.Text)
-            If sType = "Barc" Then copy.uProperties.ElementText = FillTags(copy.uProperties.ElementText)
-            If sType = "Rich" Then FillRichTags(copy)
 
             If sType = "Text" Or sType = "Rich" Then
                 Me.Controls.Add(copy)
             Else
                 Me.Controls.Add(ToPicture(copy))
+                copy.Dispose()
             End If
         Next
         Me.ResumeLayout()
@@ -188,6 +193,7 @@ Public Class frmRender
     Private Sub FillRichTags(ByVal rtb As essiRTB)
         If m_Record Is Nothing Then Exit Sub
         Dim found As Boolean
+        rtb.ReadOnly = False
         For Each col As DataColumn In m_Record.Row.Table.Columns
             Dim sTag As String = TagPrefix() & col.ColumnName & "]"
             Dim iPos As Integer = rtb.Find(sTag, 0, RichTextBoxFinds.MatchCase)
@@ -196,6 +202,7 @@ Public Class frmRender
                 iPos = rtb.Find(sTag, iPos, RichTextBoxFinds.MatchCase)
             Loop
         Next
+        rtb.ReadOnly = True
     End Sub
 
     ''' <summary>A plain PictureBox showing the layer as drawn.</summary>
@@ -204,7 +211,11 @@ Public Class frmRender
         pic.Name = copy.Name
         pic.Location = copy.Location
         pic.Size = copy.Size
-        If TypeOf copy Is PictureBox Then
+        If TypeOf copy Is essiImage Then
+            pic.Image = CType(copy, essiImage).RotatedImage()
+            pic.SizeMode = PictureBoxSizeMode.StretchImage
+            pic.BorderStyle = CType(copy, PictureBox).BorderStyle
+        ElseIf TypeOf copy Is PictureBox Then
             pic.Image = CType(copy, PictureBox).Image
             pic.SizeMode = CType(copy, PictureBox).SizeMode
             pic.BorderStyle = CType(copy, PictureBox).BorderStyle
@@ -213,6 +224,7 @@ Public Class frmRender
             copy.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
             pic.Image = bmp
             pic.SizeMode = PictureBoxSizeMode.StretchImage
+            pic.BackColor = Color.Transparent
         End If
         AddHandler pic.Click, AddressOf Picture_Click
         Return pic
@@ -224,7 +236,7 @@ Public Class frmRender
     ''' </summary>
     Private Sub Picture_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim sName As String = CType(sender, Control).Name
-        Dim sType As String = Left(sName, 4)
+        Dim sType As String = Strings.Left(sName, 4)
         If sType <> "Came" And sType <> "Sign" Then Exit Sub
         Dim found As Boolean
         Dim elem As Object = m_Face.Controls(sName)

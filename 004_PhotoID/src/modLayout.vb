@@ -376,6 +376,10 @@ Module modLayout
 
 
     Public Sub LoadLayout()
+        ' A layout opened in issue mode leaves it first (grid edits are written back, the rendered
+        ' faces closed) and comes back to it once loaded.
+        Dim bIssue As Boolean = frmMain.WeltevelMenu1.chkMain.Checked
+        frmMain.WeltevelMenu1.chkMain.Checked = False
         ' gIsLoading is cleared after the Try block, so it is reset even when loading fails.
         gIsLoading = True
         Try
@@ -544,7 +548,7 @@ Module modLayout
         If gUserRoll <> 1 Then
             gOpenMode = "issue"
         End If
-        If gOpenMode = "issue" And gIsOpened = False Then
+        If gOpenMode = "issue" And gIsOpened = False Or bIssue Then
             frmMain.WeltevelMenu1.chkMain.Checked = True
         End If
         If gUserRoll <> 1 Then
