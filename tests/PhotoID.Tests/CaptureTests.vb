@@ -283,7 +283,6 @@ Public Class CaptureTests
         Environment.SetEnvironmentVariable("TOPAZ_SIGPAD_CONNECTED", "0")
         Try
             UI(Sub()
-                   Global.PhotoID.My.MyProject.Forms.frmSig = Nothing
                    OnDialog(Sub(f)
                                 Dim frm As frmSig = CType(f, frmSig)
                                 Assert.Equal(0, frm.SigPlusNET1.GetTabletState())
@@ -298,7 +297,6 @@ Public Class CaptureTests
                End Sub)
         Finally
             Environment.SetEnvironmentVariable("TOPAZ_SIGPAD_CONNECTED", Nothing)
-            UI(Sub() Global.PhotoID.My.MyProject.Forms.frmSig = Nothing)
         End Try
     End Sub
 
@@ -349,10 +347,12 @@ Public Class CaptureTests
     Public Sub SignatureGifHasGreyLevelsWithWhiteLast()
         Dim strFile As String = Path.Combine(NewFolder(), "sig.gif")
         UI(Sub()
-               Using frm As New frmSig, bmp As New Bitmap(64, 16), g As Graphics = Graphics.FromImage(bmp)
-                   g.Clear(Color.White)
-                   g.FillRectangle(Brushes.Black, 0, 0, 16, 16)
-                   g.FillRectangle(New SolidBrush(Color.FromArgb(128, 128, 128)), 16, 0, 16, 16)
+               Using frm As New frmSig, bmp As New Bitmap(64, 16)
+                   Using g As Graphics = Graphics.FromImage(bmp)
+                       g.Clear(Color.White)
+                       g.FillRectangle(Brushes.Black, 0, 0, 16, 16)
+                       g.FillRectangle(New SolidBrush(Color.FromArgb(128, 128, 128)), 16, 0, 16, 16)
+                   End Using
                    Hide(frm, "SaveGIFWithNewColorTable", bmp, strFile)
                End Using
            End Sub)
