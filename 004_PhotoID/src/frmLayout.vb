@@ -410,8 +410,8 @@ Public Class frmLayout
         g.Dispose()
         '' The face and its elements paint themselves into the bitmap (no copy from the screen)
         Me.DrawToBitmap(bitmap1, New Rectangle(0, 0, bitmap1.Width, bitmap1.Height))
-        '' Save the Bitmap to a file
-        bitmap1.Save(strSavePath)
+        '' Save the Bitmap to a file (GDI+ opens the path itself, so "\" is made the system's separator)
+        bitmap1.Save(strSavePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         bitmap1.Dispose()
     End Sub
 

@@ -26,7 +26,8 @@ Public Class frmOpen
         For Each item In candidates
             Dim singleBreak As String
 
-            singleBreak = item.Substring(item.LastIndexOf("\"c) + 1)
+            ' The folder may end in "\" and the system may join with "/": the name follows either.
+            singleBreak = item.Substring(item.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
             lstLayout.Items.Add(singleBreak.Replace(".layout", ""))
         Next
 
@@ -51,6 +52,7 @@ Public Class frmOpen
         ' "Card1" give "C:\ws\Card1_images\me.bmp".
         sImage = frmMain.tssWorkspace.Text & lstLayout.Text & "_images\me.bmp"
 
-        PictureBox1.ImageLocation = sImage
+        ' GDI+ opens the file itself, so "\" is made the system's separator.
+        PictureBox1.ImageLocation = sImage.Replace("\"c, IO.Path.DirectorySeparatorChar)
     End Sub
 End Class

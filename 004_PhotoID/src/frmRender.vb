@@ -221,6 +221,8 @@ Public Class frmRender
             pic.BorderStyle = CType(copy, PictureBox).BorderStyle
         Else
             Dim bmp As New Bitmap(Math.Max(copy.Width, 1), Math.Max(copy.Height, 1))
+            ' Drawn at the origin: Mono clips DrawToBitmap to the control's bounds on its parent.
+            copy.Location = Point.Empty
             copy.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
             pic.Image = bmp
             pic.SizeMode = PictureBoxSizeMode.StretchImage

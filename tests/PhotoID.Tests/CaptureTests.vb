@@ -1,5 +1,5 @@
 Imports System.Data
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports System.Drawing.Imaging
 Imports System.Reflection
 
@@ -49,7 +49,8 @@ Public Class CaptureTests
 
     Private Shared Function RecordValue(ByVal field As String) As String
         Dim dt As New DataTable
-        Using da As New OleDbDataAdapter("SELECT " & field & " FROM tblESSI WHERE Name = 'Ann'", "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gCustomDB & ";")
+        ' The Jet stand-in keeps the layout's database as an SQLite file.
+        Using da As New SqliteDataAdapter("SELECT " & field & " FROM tblESSI WHERE Name = 'Ann'", "Data Source=" & gCustomDB.Replace("\", "/"))
             da.Fill(dt)
         End Using
         Return If(IsDBNull(dt.Rows(0)(0)), "", CStr(dt.Rows(0)(0)))

@@ -18,13 +18,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartEndsAtTheLicenceCheck()
-        Dim exe As String = GetType(frmMain).Assembly.Location
-        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PhotoID.exe")
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardError = True}
         Using p As Process = Process.Start(psi)
             Dim bEnded As Boolean = p.WaitForExit(60000)
             If Not bEnded Then p.Kill()
             Assert.True(bEnded, "PhotoID went past the licence check")
-            Assert.Equal(0, p.ExitCode)
+            Assert.True(p.ExitCode = 0, p.StandardError.ReadToEnd())
         End Using
     End Sub
 

@@ -39,6 +39,10 @@ Public Module TestSetup
                 uiThread.Start()
             End If
         End SyncLock
+        If Thread.CurrentThread Is uiThread Then
+            work()
+            Exit Sub
+        End If
         Dim failure As ExceptionDispatchInfo = Nothing
         Using done As New ManualResetEventSlim()
             jobs.Add(Sub()
@@ -84,7 +88,9 @@ Public Module TestSetup
         UI(Sub()
                CloseMain()
                Messages.Clear()
-               gAppExePath = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+               ' The test's output folder holds PhotoID.exe and the files beside it (Equipment.lst,
+               ' Custom); the loaded assembly may be a shadow copy elsewhere.
+               gAppExePath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
                gAppDataPath = dataPath
                gErrLogPath = Path.Combine(gAppDataPath, "ers.log")
                gIssueLogPath = Path.Combine(gAppDataPath, "Issue.log")
