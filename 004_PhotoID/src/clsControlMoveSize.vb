@@ -31,6 +31,9 @@ Public Class clsControlMoveSize
             AddHandler m_Control.MouseDown, AddressOf Control_MouseDown
             AddHandler m_Control.MouseMove, AddressOf Control_MouseMove
             AddHandler m_Control.MouseUp, AddressOf Control_MouseUp
+            ' A change in the property grid moves the handles too.
+            AddHandler m_Control.LocationChanged, AddressOf Control_Moved
+            AddHandler m_Control.SizeChanged, AddressOf Control_Moved
         End If
         If m_Handles Is Nothing Then
             ReDim m_Handles(7)
@@ -75,6 +78,8 @@ Public Class clsControlMoveSize
         RemoveHandler m_Control.MouseDown, AddressOf Control_MouseDown
         RemoveHandler m_Control.MouseMove, AddressOf Control_MouseMove
         RemoveHandler m_Control.MouseUp, AddressOf Control_MouseUp
+        RemoveHandler m_Control.LocationChanged, AddressOf Control_Moved
+        RemoveHandler m_Control.SizeChanged, AddressOf Control_Moved
         m_Control = Nothing
     End Sub
 
@@ -87,6 +92,10 @@ Public Class clsControlMoveSize
         For i As Integer = 0 To 7
             m_Handles(i).Location = New Point(xs(i) - h, ys(i) - h)
         Next
+    End Sub
+
+    Private Sub Control_Moved(ByVal sender As Object, ByVal e As EventArgs)
+        PlaceHandles()
     End Sub
 
     Private Sub UpdateProperties()

@@ -49,7 +49,10 @@ Public Class essiBarcode
             Dim writer As New ZXing.BarcodeWriter
             writer.Format = CType(uProperties.Symbology, ZXing.BarcodeFormat)
             writer.Options = New ZXing.Common.EncodingOptions With {.Width = szCode.Width, .Height = szCode.Height, .Margin = 2}
-            bmp = writer.Write(uProperties.ElementText)
+            ' A 32-bit copy: libgdiplus hangs turning ZXing's 24-bit picture.
+            Using bmpCode As Bitmap = writer.Write(uProperties.ElementText)
+                bmp = New Bitmap(bmpCode)
+            End Using
         Catch ex As Exception
             bmp = PlaceholderImage(szCode, uProperties.ElementText)
         End Try

@@ -55,7 +55,11 @@ Public Class essiImage
     End Function
 
     Protected Overrides Sub OnPaint(ByVal pe As PaintEventArgs)
-        If uProperties.Angle = ImgRotation.None Or Me.Image Is Nothing Then
+        If Me.Image Is Nothing Then
+            ' An empty layer shows its frame, so it can be found and picked.
+            ControlPaint.DrawBorder(pe.Graphics, Me.ClientRectangle, Color.Gray, ButtonBorderStyle.Dashed)
+            MyBase.OnPaint(pe)
+        ElseIf uProperties.Angle = ImgRotation.None Then
             MyBase.OnPaint(pe)
         Else
             Using bmp As Image = RotatedImage()

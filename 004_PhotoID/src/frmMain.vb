@@ -428,7 +428,13 @@ Public Class frmMain
         End Try
     End Sub
 
+    ' Set while saveCustomDB runs: under Mono the grid raises CellValueChanged again from the
+    ' EndEdit below, which would call it again without end.
+    Private m_bSaving As Boolean = False
+
     Public Sub saveCustomDB()
+        If m_bSaving Then Exit Sub
+        m_bSaving = True
         Try
             ' Commit the cell being edited first, otherwise its value is not part of the update.
             gridDB1.EndEdit()
@@ -437,6 +443,7 @@ Public Class frmMain
         Catch ex As Exception
             ErrorLog("UpdateDB !" & ex.Message)
         Finally
+            m_bSaving = False
         End Try
     End Sub
 

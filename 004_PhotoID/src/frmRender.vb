@@ -198,8 +198,10 @@ Public Class frmRender
             Dim sTag As String = TagPrefix() & col.ColumnName & "]"
             Dim iPos As Integer = rtb.Find(sTag, 0, RichTextBoxFinds.MatchCase)
             Do While iPos >= 0
-                rtb.SelectedText = FieldValue(sTag, found)
-                iPos = rtb.Find(sTag, iPos, RichTextBoxFinds.MatchCase)
+                Dim sValue As String = FieldValue(sTag, found)
+                rtb.Select(iPos, sTag.Length)
+                rtb.SelectedText = sValue
+                iPos = rtb.Find(sTag, iPos + sValue.Length, RichTextBoxFinds.MatchCase)
             Loop
         Next
         rtb.ReadOnly = True

@@ -13,7 +13,8 @@ Public Class CaptureTests
     ' A layout with a camera and a signature layer named after [Custom.Name], in issue mode on the
     ' record "Ann", as the user gets there.
     Private Shared Sub IssueCard()
-        Start()
+        ' frmPic reads the device list from the data folder, else from beside the program.
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmPic).Assembly.Location), "Equipment.lst"), Path.Combine(Start(), "Equipment.lst"))
         Dim strCsv As String = Path.Combine(NewFolder(), "rows.csv")
         File.WriteAllLines(strCsv, {"Name,Dept", "Ann,HR"})
         UI(Sub()

@@ -92,7 +92,7 @@ Public Class DataTests
                DataPane.btnImport.PerformClick()
                Assert.Equal({"Name", "Dept"}, DataPane.lvFields.Items.Cast(Of ListViewItem).Skip(3).Select(Function(i) i.Text))
            End Sub)
-        Assert.Equal(Of String)({"Ann|Sales", "Bob|IT", "Cy|IT"}, CustomRows("SELECT * FROM tblESSI ORDER BY CustomID").Rows.Cast(Of DataRow).Select(Function(r) r("Name") & "|" & r("Dept")))
+        Assert.Equal({"Ann|Sales", "Bob|IT", "Cy|IT"}, CustomRows("SELECT * FROM tblESSI ORDER BY CustomID").Rows.Cast(Of DataRow).Select(Function(r) r("Name") & "|" & r("Dept")))
     End Sub
 
     <Fact>

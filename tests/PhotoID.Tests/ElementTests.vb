@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
+Imports System.Reflection
 
 ' Issue 6: the layout elements on the design faces, their handles and the menu's element
 ' commands; then the rules they rest on (save/load of every kind, rotation, applied properties).
@@ -8,7 +9,7 @@ Public Class ElementTests
 
     Private Shared ReadOnly Kinds() As String = {"Text", "Shape", "Barcode", "Image", "Camera", "RichText", "Signature"}
 
-    ' A new layout with both faces, as the user makes it: New, then Back on in the grid.
+    ' A new layout as the user makes it: New, then (bBack) Back on in the grid.
     Private Shared Function NewCard(Optional ByVal bBack As Boolean = False) As String
         Dim data As String = Start()
         UI(Sub()
@@ -24,14 +25,15 @@ Public Class ElementTests
         TypeDescriptor.GetProperties(obj)(name).SetValue(obj, value)
     End Sub
 
+    ' Selects the face, then presses the menu's add button of each kind.
     Private Shared Sub AddOn(ByVal frm As frmLayout, ByVal ParamArray kinds() As String)
         frm.FaceSelected()
         For Each strKind As String In kinds
-            MenuButton(strKind).PerformClick()
+            Menu(strKind).PerformClick()
         Next
     End Sub
 
-    Private Shared Function MenuButton(ByVal text As String) As Button
+    Private Shared Function Menu(ByVal text As String) As Button
         Return AllControls(MainForm.WeltevelMenu1).OfType(Of Button)().First(Function(b) b.Text = text)
     End Function
 
@@ -44,6 +46,25 @@ Public Class ElementTests
         MainForm.tvProperty.SelectedNode = MainForm.tvProperty.Nodes(0).Nodes(face).Nodes(name)
         SelectLayer()
     End Sub
+
+    Private Shared Sub ClickOn(ByVal ctrl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Mouse(ByVal x As Integer, ByVal y As Integer) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+    End Function
+
+    Private Shared Function Picture(ByVal data As String, ByVal c As Color) As String
+        Dim strFile As String = Path.Combine(data, "pic.png")
+        Using bmp As New Bitmap(4, 2)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(c)
+            End Using
+            bmp.Save(strFile, Imaging.ImageFormat.Png)
+        End Using
+        Return strFile
+    End Function
 
     <Fact>
     Public Sub MenuAddsEachKindToFrontAndBack()
@@ -64,6 +85,336 @@ Public Class ElementTests
                ' The new layer is the selected one, on top of the face.
                Assert.Same(CType(Layer(gFormBack, "Shape2"), essiShape).uProperties, MainForm.PropertyGrid1.SelectedObject)
                Assert.True(gFormBack.Controls.GetChildIndex(Layer(gFormBack, "Shape2")) < gFormBack.Controls.GetChildIndex(Layer(gFormBack, "Text1")))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SelectFromTreeAndByClick()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text", "Shape")
+               PickNode("Front", "Text1")
+               Assert.Same(CType(Layer(gFormFront, "Text1"), essiText).uProperties, MainForm.PropertyGrid1.SelectedObject)
+               Assert.True(gFormFront.cCMS.IsVisible)
+               Assert.True(MainForm.WeltevelMenu1.btnDeleteElement.Enabled)
+               ClickOn(Layer(gFormFront, "Shape2"))
+               Assert.Same(CType(Layer(gFormFront, "Shape2"), essiShape).uProperties, MainForm.PropertyGrid1.SelectedObject)
+               Assert.Equal("Card1\Front\Shape2", MainForm.tvProperty.SelectedNode.FullPath)
+               ' A click on the face leaves the element.
+               gFormFront.FaceSelected()
+               Assert.False(gFormFront.cCMS.IsVisible)
+               Assert.False(MainForm.WeltevelMenu1.btnDeleteElement.Enabled)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HandlesMoveAndResizeAndUpdateProperties()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Barcode")
+               Dim bc As essiBarcode = Layer(gFormFront, "Barcode1")
+               PickNode("Front", "Barcode1")
+               Dim cms As clsControlMoveSize = gFormFront.cCMS
+               cms.Control_MouseDown(bc, Mouse(10, 10))
+               cms.Control_MouseMove(bc, Mouse(30, 25))
+               cms.Control_MouseUp(bc, Mouse(30, 25))
+               Assert.Equal(New Point(32, 27), bc.uProperties.Location)
+               Dim hs = gFormFront.Controls.OfType(Of Panel)().Where(Function(p) p.Name = "").ToList()
+               Assert.Equal(8, hs.Count)
+               ' Bottom-right grows the size; top-left moves the corner and keeps the bottom-right.
+               Dim hBR As Panel = hs.First(Function(p) CInt(p.Tag) = 4)
+               cms.Control_MouseDown(hBR, Mouse(3, 3))
+               cms.Handle_MouseMove(hBR, Mouse(13, 8))
+               cms.Control_MouseUp(hBR, Mouse(13, 8))
+               Assert.Equal(New Size(160, 55), bc.uProperties.ElementSize)
+               Assert.Equal(New Point(bc.Right - 3, bc.Bottom - 3), hBR.Location)
+               Dim hTL As Panel = hs.First(Function(p) CInt(p.Tag) = 0)
+               cms.Control_MouseDown(hTL, Mouse(3, 3))
+               cms.Handle_MouseMove(hTL, Mouse(-2, 8))
+               cms.Control_MouseUp(hTL, Mouse(-2, 8))
+               Assert.Equal(New Rectangle(27, 32, 165, 50), New Rectangle(bc.uProperties.Location, bc.uProperties.ElementSize))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MenuRotatesOrdersAndDeletes()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text", "Camera", "Shape")
+               Dim txt As essiText = Layer(gFormFront, "Text1")
+               PickNode("Front", "Text1")
+               Menu("Rotate").PerformClick()
+               Assert.Equal(15, txt.uProperties.Angle)
+               Menu("To Front").PerformClick()
+               Assert.Equal(0, gFormFront.Controls.GetChildIndex(txt) - gFormFront.Controls.OfType(Of Panel).Count(Function(p) p.Name = "" AndAlso p.Parent Is gFormFront))
+               Menu("To Back").PerformClick()
+               Assert.Equal(gFormFront.Controls.Count - 2, gFormFront.Controls.GetChildIndex(txt))
+               PickNode("Front", "Camera2")
+               Menu("Delete").PerformClick()
+               Assert.Null(Layer(gFormFront, "Camera2"))
+               Assert.False(MainForm.tvProperty.Nodes(0).Nodes("Front").Nodes.ContainsKey("Camera2"))
+               Assert.Equal("", gCam)
+               Assert.Equal("Card1\Front", MainForm.tvProperty.SelectedNode.FullPath)
+               Assert.False(Menu("Delete").Enabled)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FaceImageOrientationBackFaceAndPrinter()
+        Dim data As String = NewCard()
+        UI(Sub()
+               ' (the path as Windows gives it: FaceImage keeps only drive or UNC paths)
+               SetProp(gFormFront.uProperties, "FaceImage", Picture(data, Color.Blue).Replace("/pic", "\\pic"))
+               Assert.NotNull(gFormFront.BackgroundImage)
+               SetProp(gFormFront.uProperties, "FaceOrientation", Orientation.Landscape)
+               Assert.Equal(New Size(337, 213), gFormFront.Size)
+               SetProp(MainForm.lProperties, "Back", True)
+               Assert.True(gFormBack.Visible)
+               Assert.Equal("Back", MainForm.tvProperty.Nodes(0).Nodes(1).Text)
+               SetProp(MainForm.lProperties, "Back", False)
+               Assert.Equal(1, MainForm.tvProperty.Nodes(0).Nodes.Count)
+               Assert.True(gFormBack.IsDisposed)
+               Dim prop As PropertyDescriptor = TypeDescriptor.GetProperties(MainForm.lProperties)("IDPrinter")
+               Dim printer As String = prop.Converter.GetStandardValues().Cast(Of Object).Last()
+               prop.SetValue(MainForm.lProperties, printer)
+               SaveLayout()
+               gLayout2Open = "Card1"
+               LoadLayout()
+               Assert.Equal(printer, MainForm.lProperties.IDPrinter)
+               Assert.Equal(Orientation.Landscape, gFormFront.uProperties.FaceOrientation)
+               Assert.Equal(Color.Blue.ToArgb, CType(gFormFront.BackgroundImage, Bitmap).GetPixel(1, 1).ToArgb)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TextRichTextAndImageEditsFromTheirMenus()
+        Dim data As String = NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text", "RichText", "Image")
+               PickNode("Front", "Text1")
+               OnDialog(Typed("Name:"))
+               gFormFront.tsmiTextEdit.PerformClick()
+               Assert.Equal("Name:", CType(Layer(gFormFront, "Text1"), essiText).Text)
+
+               Dim rtb As essiRTB = Layer(gFormFront, "RichText2")
+               PickNode("Front", "RichText2")
+               OnDialog(Sub(f)
+                            Dim te As frmTextEdit = f
+                            te.RichTextBox1.SelectAll()
+                            te.C_Bold.PerformClick()
+                            te.C_Italic.PerformClick()
+                            te.C_Underline.PerformClick()
+                            te.C_AlignCenter.PerformClick()
+                            te.RichTextBox1.SelectionColor = Color.Red
+                            te.Button1.PerformClick()
+                        End Sub)
+               gFormFront.tsmiTextEdit.PerformClick()
+               rtb.SelectAll()
+               Assert.Equal(FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline, rtb.SelectionFont.Style)
+               Assert.Equal(HorizontalAlignment.Center, rtb.SelectionAlignment)
+               Assert.Equal(Color.Red.ToArgb, rtb.SelectionColor.ToArgb)
+
+               Dim strFile As String = Picture(data, Color.Green)
+               PickNode("Front", "Image3")
+               OnDialog(Sub(f)
+                            AllControls(f).OfType(Of ComboBox)().First(Function(c) c.Visible AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
+                            Press("Open")(f)
+                        End Sub)
+               gFormFront.tmsiImageLoad.PerformClick()
+               Assert.Equal(Color.Green.ToArgb, CType(CType(Layer(gFormFront, "Image3"), essiImage).Image, Bitmap).GetPixel(1, 1).ToArgb)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MagneticTracksAndConditionEditor()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text")
+               OnDialog(Sub(f)
+                            CType(f, frmMagProp).txtTrack1.Text = "[Custom.ID]"
+                            Press("Apply")(f)
+                        End Sub)
+               Menu("Magnetic").PerformClick()
+               Assert.Equal("%" & vbLf & "[Custom.ID]" & vbLf & "?", MainForm.lProperties.MagTrack1)
+
+               Dim txt As essiText = Layer(gFormFront, "Text1")
+               txt.uProperties.TextAlign = essiText.idTextAlignment.Center
+               txt.uProperties.TextAllCaps = True
+               PickNode("Front", "Text1")
+               Dim copy As clsTextProperties = Nothing, strElement As String = Nothing
+               OnDialog(Sub(f)
+                            copy = CType(f, frmCondition).PropertyGrid1.SelectedObject
+                            strElement = CType(f, frmCondition).lblElement.Text
+                            f.Close()
+                        End Sub)
+               Menu("Condition").PerformClick()
+               Assert.Equal("Card1\Front\Text1", strElement)
+               Assert.NotSame(txt.uProperties, copy)
+               Assert.Equal(essiText.idTextAlignment.Center, copy.TextAlign)
+               Assert.True(copy.TextAllCaps)
+               Assert.Equal(txt.uProperties.ElementFont, copy.ElementFont)
+           End Sub)
+    End Sub
+
+    ' Every kind with values other than its defaults, saved and reopened: LoadLayout walks the rows
+    ' by the counts the Save… routines write, so one wrong count loses or garbles what follows.
+    <Fact>
+    Public Sub SaveAndReopenKeepsEveryKind()
+        Dim data As String = NewCard(True)
+        Dim strPic As String = Picture(data, Color.Green)
+        Dim before As String = Nothing
+        UI(Sub()
+               AddOn(gFormFront, Kinds)
+               AddOn(gFormBack, "Text", "Shape", "Barcode", "Image", "RichText")
+               For Each frm As frmLayout In {gFormFront, gFormBack}
+                   For Each ctrl As Control In frm.Controls
+                       If ctrl.Name = "" OrElse ctrl.Name.StartsWith("pnl") Then Continue For
+                       Dim u As Object = CType(ctrl, Object).uProperties
+                       u.Location = New Point(ctrl.Left + 5, ctrl.Top + 7)
+                       u.ElementSize = New Size(ctrl.Width + 3, ctrl.Height + 1)
+                       Select Case ctrl.GetType().Name
+                           Case "essiText"
+                               u.Text = "Name" : u.Border = BorderStyle.FixedSingle : u.BackColor = Color.Yellow
+                               u.ElementFont = New Font(FontFamily.GenericSansSerif, 12, FontStyle.Bold) : u.FontColor = Color.Blue
+                               u.TextAlign = essiText.idTextAlignment.Center : u.Angle = -30 : u.TextAllCaps = True
+                           Case "essiShape"
+                               u.BackColor = Color.Gray : u.BorderColor = Color.Red : u.BorderStyle = DashStyle.Dot : u.BorderWidth = 3
+                               u.Curvature = 9 : u.CurveCorners = CurveCorners.TopLeft_BottomLeft : u.FillColor = Color.Navy : u.FillStyle = essiShape.ShapeFillStyle.Cross
+                           Case "essiBarcode"
+                               u.Angle = essiBarcode.BarcodeRotation.R_270 : u.ElementText = "4006381333931" : u.Symbology = essiBarcode.BarcodeSymbology.EAN13
+                           Case "essiImage"
+                               u.Angle = essiImage.ImgRotation.R_90 : u.ElementBorder = BorderStyle.Fixed3D : u.ImageFile = strPic
+                           Case "essiCam", "essiSig"
+                               u.Angle = 5 : u.ElementBorder = BorderStyle.FixedSingle : u.NamingLink = "[Custom.ID]"
+                           Case "essiRTB"
+                               CType(ctrl, essiRTB).Text = "Rich " & frm.Text
+                       End Select
+                   Next
+               Next
+               gFormFront.FaceSelected()
+               before = Describe()
+               SaveLayout()
+               gLayout2Open = "Card1"
+               LoadLayout()
+               Assert.Equal(before, Describe())
+               Assert.Equal("Front.Came.Camera5", gCam)
+               Assert.Equal("Front.Sign.Signature7", gSig)
+               Assert.Equal(7, gFormBack.uProperties.objCount)
+           End Sub)
+        Assert.Contains("Rich Back", before)
+        Assert.Contains("Angle=FlipX_R90", before)
+    End Sub
+
+    ' Every browsable property of every layer, in tree order, with its picture's first pixel.
+    Private Shared Function Describe() As String
+        Dim sb As New Text.StringBuilder
+        For Each faceNode As TreeNode In MainForm.tvProperty.Nodes(0).Nodes
+            Dim frm As frmLayout = If(faceNode.Text = "Front", gFormFront, gFormBack)
+            For Each node As TreeNode In faceNode.Nodes
+                Dim ctrl As Control = frm.Controls(node.Text)
+                sb.Append(faceNode.Text & "." & node.Text & ":" & ctrl.GetType().Name & " z" & frm.Controls.GetChildIndex(ctrl))
+                For Each prop As PropertyDescriptor In TypeDescriptor.GetProperties(CType(ctrl, Object).uProperties)
+                    sb.Append(" " & prop.Name & "=" & prop.Converter.ConvertToInvariantString(prop.GetValue(CType(ctrl, Object).uProperties)))
+                Next
+                If TypeOf ctrl Is essiRTB Then sb.Append(" " & ctrl.Text)
+                If TypeOf ctrl Is PictureBox Then sb.Append(" " & CType(CType(ctrl, PictureBox).Image, Bitmap).GetPixel(0, 0).ToArgb)
+                sb.AppendLine()
+            Next
+        Next
+        Return sb.ToString()
+    End Function
+
+    ' frmLayout.RotateLayer: text turns by 15 degrees keeping the sign (VB Mod), barcode and image
+    ' by quarter turns over 4 values, camera and signature over the 8 rotate/flip values.
+    <Fact>
+    Public Sub RotateLayerWrapsAroundForEachKind()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text", "Barcode", "Image", "Camera", "Signature", "Shape")
+               Dim txt As essiText = Layer(gFormFront, "Text1")
+               gFormFront.RotateLayer("Text1", "Left")
+               Assert.Equal(-15, txt.uProperties.Angle)
+               txt.uProperties.Angle = 350
+               gFormFront.RotateLayer("Text1", "Right")
+               Assert.Equal(5, txt.uProperties.Angle)
+               Dim bc As essiBarcode = Layer(gFormFront, "Barcode2")
+               gFormFront.RotateLayer("Barcode2", "Left")
+               Assert.Equal(essiBarcode.BarcodeRotation.R_270, bc.uProperties.Angle)
+               Assert.True(bc.Image.Height > bc.Image.Width)
+               gFormFront.RotateLayer("Barcode2", "Right")
+               Assert.Equal(essiBarcode.BarcodeRotation.None, bc.uProperties.Angle)
+               Dim img As essiImage = Layer(gFormFront, "Image3")
+               img.uProperties.Angle = essiImage.ImgRotation.R_270
+               gFormFront.RotateLayer("Image3", "Right")
+               Assert.Equal(essiImage.ImgRotation.None, img.uProperties.Angle)
+               Dim cam As essiCam = Layer(gFormFront, "Camera4")
+               gFormFront.RotateLayer("Camera4", "Left")
+               Assert.Equal(essiCam.ImgRotation.FlipX_R270, cam.uProperties.Angle)
+               Dim sig As essiSig = Layer(gFormFront, "Signature5")
+               sig.uProperties.Angle = essiSig.ImgRotation.FlipX_R270
+               gFormFront.RotateLayer("Signature5", "Right")
+               Assert.Equal(essiSig.ImgRotation.None, sig.uProperties.Angle)
+               ' A shape does not turn.
+               gFormFront.RotateLayer("Shape6", "Right")
+           End Sub)
+    End Sub
+
+    ' What each kind shows of the values set in the grid.
+    <Fact>
+    Public Sub GridValuesShowOnTheFace()
+        Dim data As String = NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text", "Shape", "Barcode", "Image", "Camera")
+               Dim txt As essiText = Layer(gFormFront, "Text1")
+               SetProp(txt.uProperties, "Text", "Ann Lee")
+               SetProp(txt.uProperties, "TextAllCaps", True)
+               SetProp(txt.uProperties, "TextAlign", essiText.idTextAlignment.Center)
+               SetProp(txt.uProperties, "Border", BorderStyle.FixedSingle)
+               SetProp(txt.uProperties, "FontColor", Color.Red)
+               SetProp(txt.uProperties, "ElementSize", New Size(90, 30))
+               Assert.Equal("ANN LEE", txt.Text)
+               Assert.Equal("Ann Lee", txt.uProperties.Text)
+               Assert.Equal(ContentAlignment.MiddleCenter, txt.TextAlign)
+               Assert.Equal(BorderStyle.FixedSingle, txt.BorderStyle)
+               Assert.Equal(Color.Red, txt.ForeColor)
+               Assert.Equal(New Size(90, 30), txt.Size)
+
+               Dim shp As essiShape = Layer(gFormFront, "Shape2")
+               SetProp(shp.uProperties, "FillStyle", essiShape.ShapeFillStyle.Solid)
+               SetProp(shp.uProperties, "FillColor", Color.Red)
+               SetProp(shp.uProperties, "BorderWidth", 0)
+               SetProp(shp.uProperties, "Curvature", 20)
+               SetProp(shp.uProperties, "CurveCorners", CurveCorners.TopLeft)
+               Using bmp As New Bitmap(shp.Width, shp.Height)
+                   shp.DrawToBitmap(bmp, New Rectangle(Point.Empty, shp.Size))
+                   Assert.Equal(Color.Red.ToArgb, bmp.GetPixel(shp.Width \ 2, shp.Height \ 2).ToArgb)
+                   Assert.Equal(Color.Red.ToArgb, bmp.GetPixel(shp.Width - 2, 1).ToArgb)
+                   Assert.NotEqual(Color.Red.ToArgb, bmp.GetPixel(1, 1).ToArgb)
+               End Using
+
+               Dim bc As essiBarcode = Layer(gFormFront, "Barcode3")
+               Dim imgCode As Image = bc.Image
+               SetProp(bc.uProperties, "Symbology", essiBarcode.BarcodeSymbology.QRCode)
+               Assert.NotSame(imgCode, bc.Image)
+               Dim reader As New ZXing.BarcodeReader
+               Assert.Equal("123456789", reader.Decode(CType(bc.Image, Bitmap)).Text)
+               Assert.Equal(ZXing.BarcodeFormat.QR_CODE, reader.Decode(CType(bc.Image, Bitmap)).BarcodeFormat)
+
+               Dim img As essiImage = Layer(gFormFront, "Image4")
+               SetProp(img.uProperties, "ImageFile", Picture(data, Color.Green))
+               Assert.Equal("Image", img.uProperties.ImageFile)
+               Assert.Equal(New Size(4, 2), img.Image.Size)
+               SetProp(img.uProperties, "Angle", essiImage.ImgRotation.R_90)
+               Assert.Equal(New Size(4, 2), img.Image.Size)
+               Assert.Equal(New Size(2, 4), img.RotatedImage().Size)
+               SetProp(img.uProperties, "ImageFile", "")
+               Assert.Null(img.Image)
+
+               Dim cam As essiCam = Layer(gFormFront, "Camera5")
+               SetProp(cam.uProperties, "Angle", essiCam.ImgRotation.R_90)
+               SetProp(cam.uProperties, "ElementBorder", BorderStyle.FixedSingle)
+               Assert.Equal(New Size(cam.Height, cam.Width), New Size(cam.Image.Height, cam.Image.Width))
+               Assert.Equal(BorderStyle.FixedSingle, cam.BorderStyle)
            End Sub)
     End Sub
 End Class

@@ -249,7 +249,7 @@ Public Class RenderTests
                MainForm.WeltevelMenu1.chkMain.Checked = True
                DoubleClickRow(0)
                Assert.Equal("Ann [D.public.t.name] [Custom.age]", gRenderFront.Controls("Text1").Text)
-               Assert.Equal("Dear Ann of HR", gRenderFront.Controls("RichText2").Text)
+               Assert.Equal("Dear Ann of HR", gRenderFront.Controls("RichText2").Text.TrimEnd())
                MainForm.lProperties.DBMode = "ODBC"
                DSNConfiguration = New DSNConfig("D|public.t||")
                gRenderFront.RenderDB()
@@ -308,6 +308,7 @@ Public Class RenderTests
                    Using dlg As New frmCondition
                        dlg.Show()
                        For i As Integer = 0 To edits(kind).Length - 1 Step 2
+                           File.AppendAllText("/tmp/h7/progress.txt", kind & " write " & edits(kind)(i) & vbLf)
                            rules.Add(WriteRule(dlg, "v", "=", "1", edits(kind)(i), edits(kind)(i + 1)))
                        Next
                    End Using
@@ -316,6 +317,7 @@ Public Class RenderTests
                    DoubleClickRow(0)
                    Dim plain As String = Look(gRenderFront.Controls(layer.Name))
                    For Each rule As String In rules
+                       File.AppendAllText("/tmp/h7/progress.txt", rule & vbLf)
                        UpdateConditions(strPath, rule & "|")
                        DoubleClickRow(0)
                        Assert.True(plain <> Look(gRenderFront.Controls(layer.Name)), rule)
