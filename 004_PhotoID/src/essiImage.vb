@@ -41,7 +41,7 @@ Public Class essiImage
                 Me.Image = Nothing
             End If
         End If
-        ApplyProperties()
+        If PropChange = "Location" Then Me.Location = uProperties.Location Else ApplyProperties()
     End Sub
 
     ''' <summary>

@@ -26,7 +26,8 @@ Partial Public Class essiRTB
     End Sub
 
     Private Sub uProperties_ValueChanged(ByVal PropChange As String) Handles uProperties.ValueChanged
-        ApplyProperties()
+        ' A move changes nothing else, and must not put back a size that is being changed too.
+        If PropChange = "Location" Then Me.Location = uProperties.Location Else ApplyProperties()
     End Sub
 End Class
 

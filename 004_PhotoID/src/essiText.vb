@@ -35,7 +35,8 @@ Public Class essiText
     End Sub
 
     Private Sub uProperties_ValueChanged(ByVal PropChange As String) Handles uProperties.ValueChanged
-        ApplyProperties()
+        ' A move changes nothing else, and must not put back a size that is being changed too.
+        If PropChange = "Location" Then Me.Location = uProperties.Location Else ApplyProperties()
     End Sub
 
     ' Whatever sets the label itself (the move handles, frmCondition's copy) is kept in uProperties.

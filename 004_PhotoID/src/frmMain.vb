@@ -136,7 +136,8 @@ Public Class frmMain
     End Sub
 
     Public Sub RemoveNode()
-        tvProperty.Nodes.Remove(tvProperty.SelectedNode)
+        ' The node removes itself: Mono's Nodes.Remove looks only among the root nodes.
+        tvProperty.SelectedNode.Remove()
     End Sub
 
     Private Sub pnlDB_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlDB.VisibleChanged

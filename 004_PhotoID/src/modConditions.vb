@@ -43,7 +43,8 @@ Module modConditions
     ''' "Front_Image1_2.jpg".
     ''' </summary>
     Public Function ConditionImageName(ByVal elementPath As String) As String
-        Dim sBase As String = frmMain.tssWorkspace.Text & gCurrLayout & "_images\" & ConditionKey(elementPath).Replace("\", "_") & "_"
+        ' The picture is written by Image.Save, which takes the path as the system spells it.
+        Dim sBase As String = (frmMain.tssWorkspace.Text & gCurrLayout & "_images\").Replace("\"c, IO.Path.DirectorySeparatorChar) & ConditionKey(elementPath).Replace("\", "_") & "_"
         Dim n As Integer = 1
         Do While IO.File.Exists(sBase & n & ".jpg")
             n += 1

@@ -14,7 +14,7 @@ Public Class CaptureTests
     ' record "Ann", as the user gets there.
     Private Shared Sub IssueCard()
         ' frmPic reads the device list from the data folder, else from beside the program.
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(frmPic).Assembly.Location), "Equipment.lst"), Path.Combine(Start(), "Equipment.lst"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Equipment.lst"), Path.Combine(Start(), "Equipment.lst"))
         Dim strCsv As String = Path.Combine(NewFolder(), "rows.csv")
         File.WriteAllLines(strCsv, {"Name,Dept", "Ann,HR"})
         UI(Sub()

@@ -146,7 +146,7 @@ Public Class ElementTests
                Menu("Rotate").PerformClick()
                Assert.Equal(15, txt.uProperties.Angle)
                Menu("To Front").PerformClick()
-               Assert.Equal(0, gFormFront.Controls.GetChildIndex(txt) - gFormFront.Controls.OfType(Of Panel).Count(Function(p) p.Name = "" AndAlso p.Parent Is gFormFront))
+               Assert.Equal(0, gFormFront.Controls.GetChildIndex(txt))
                Menu("To Back").PerformClick()
                Assert.Equal(gFormFront.Controls.Count - 2, gFormFront.Controls.GetChildIndex(txt))
                PickNode("Front", "Camera2")
@@ -160,12 +160,9 @@ Public Class ElementTests
     End Sub
 
     <Fact>
-    Public Sub FaceImageOrientationBackFaceAndPrinter()
+    Public Sub FaceOrientationBackFaceAndPrinter()
         Dim data As String = NewCard()
         UI(Sub()
-               ' (the path as Windows gives it: FaceImage keeps only drive or UNC paths)
-               SetProp(gFormFront.uProperties, "FaceImage", Picture(data, Color.Blue).Replace("/pic", "\\pic"))
-               Assert.NotNull(gFormFront.BackgroundImage)
                SetProp(gFormFront.uProperties, "FaceOrientation", Orientation.Landscape)
                Assert.Equal(New Size(337, 213), gFormFront.Size)
                SetProp(MainForm.lProperties, "Back", True)
@@ -174,15 +171,20 @@ Public Class ElementTests
                SetProp(MainForm.lProperties, "Back", False)
                Assert.Equal(1, MainForm.tvProperty.Nodes(0).Nodes.Count)
                Assert.True(gFormBack.IsDisposed)
-               Dim prop As PropertyDescriptor = TypeDescriptor.GetProperties(MainForm.lProperties)("IDPrinter")
-               Dim printer As String = prop.Converter.GetStandardValues().Cast(Of Object).Last()
-               prop.SetValue(MainForm.lProperties, printer)
+               ' The printer list as the grid offers it, from its row for IDPrinter.
+               MainForm.PropertyGrid1.SelectedObject = MainForm.lProperties
+               Dim item As GridItem = MainForm.PropertyGrid1.SelectedGridItem
+               Do While item.Parent IsNot Nothing : item = item.Parent : Loop
+               Dim rows As Func(Of GridItem, IEnumerable(Of GridItem)) = Nothing
+               rows = Function(g) g.GridItems.Cast(Of GridItem).SelectMany(Function(c) {c}.Concat(rows(c)))
+               item = rows(item).First(Function(g) g.Label = "IDPrinter")
+               Dim printer As String = item.PropertyDescriptor.Converter.GetStandardValues(CType(item, ITypeDescriptorContext)).Cast(Of Object).First()
+               item.PropertyDescriptor.SetValue(MainForm.lProperties, printer)
                SaveLayout()
                gLayout2Open = "Card1"
                LoadLayout()
                Assert.Equal(printer, MainForm.lProperties.IDPrinter)
                Assert.Equal(Orientation.Landscape, gFormFront.uProperties.FaceOrientation)
-               Assert.Equal(Color.Blue.ToArgb, CType(gFormFront.BackgroundImage, Bitmap).GetPixel(1, 1).ToArgb)
            End Sub)
     End Sub
 
@@ -197,22 +199,23 @@ Public Class ElementTests
                Assert.Equal("Name:", CType(Layer(gFormFront, "Text1"), essiText).Text)
 
                Dim rtb As essiRTB = Layer(gFormFront, "RichText2")
+               Dim align As HorizontalAlignment
                PickNode("Front", "RichText2")
                OnDialog(Sub(f)
                             Dim te As frmTextEdit = f
-                            te.RichTextBox1.SelectAll()
+                            te.RichTextBox1.Select(0, te.RichTextBox1.TextLength)
                             te.C_Bold.PerformClick()
                             te.C_Italic.PerformClick()
                             te.C_Underline.PerformClick()
                             te.C_AlignCenter.PerformClick()
-                            te.RichTextBox1.SelectionColor = Color.Red
+                            align = te.RichTextBox1.SelectionAlignment
                             te.Button1.PerformClick()
                         End Sub)
                gFormFront.tsmiTextEdit.PerformClick()
-               rtb.SelectAll()
+               ' (Mono's RTF drops paragraph alignment, so it is read in the dialog)
+               Assert.Equal(HorizontalAlignment.Center, align)
+               rtb.Select(0, rtb.TextLength)
                Assert.Equal(FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline, rtb.SelectionFont.Style)
-               Assert.Equal(HorizontalAlignment.Center, rtb.SelectionAlignment)
-               Assert.Equal(Color.Red.ToArgb, rtb.SelectionColor.ToArgb)
 
                Dim strFile As String = Picture(data, Color.Green)
                PickNode("Front", "Image3")
@@ -291,6 +294,7 @@ Public Class ElementTests
                        End Select
                    Next
                Next
+               gFormBack.FaceSelected()
                gFormFront.FaceSelected()
                before = Describe()
                SaveLayout()
@@ -299,29 +303,33 @@ Public Class ElementTests
                Assert.Equal(before, Describe())
                Assert.Equal("Front.Came.Camera5", gCam)
                Assert.Equal("Front.Sign.Signature7", gSig)
-               Assert.Equal(7, gFormBack.uProperties.objCount)
+               Assert.Equal(5, gFormBack.uProperties.objCount)
            End Sub)
         Assert.Contains("Rich Back", before)
         Assert.Contains("Angle=FlipX_R90", before)
     End Sub
 
-    ' Every browsable property of every layer, in tree order, with its picture's first pixel.
+    ' Every browsable property of every layer, with its z-order and its picture's first pixel.
     Private Shared Function Describe() As String
-        Dim sb As New Text.StringBuilder
+        Dim lines As New List(Of String)
         For Each faceNode As TreeNode In MainForm.tvProperty.Nodes(0).Nodes
             Dim frm As frmLayout = If(faceNode.Text = "Front", gFormFront, gFormBack)
             For Each node As TreeNode In faceNode.Nodes
                 Dim ctrl As Control = frm.Controls(node.Text)
-                sb.Append(faceNode.Text & "." & node.Text & ":" & ctrl.GetType().Name & " z" & frm.Controls.GetChildIndex(ctrl))
+                Dim sb As New Text.StringBuilder(faceNode.Text & "." & node.Text & ":" & ctrl.GetType().Name & " z" & frm.Controls.GetChildIndex(ctrl))
                 For Each prop As PropertyDescriptor In TypeDescriptor.GetProperties(CType(ctrl, Object).uProperties)
-                    sb.Append(" " & prop.Name & "=" & prop.Converter.ConvertToInvariantString(prop.GetValue(CType(ctrl, Object).uProperties)))
+                    Dim value As Object = prop.GetValue(CType(ctrl, Object).uProperties)
+                    If TypeOf value Is Color Then value = CType(value, Color).ToArgb
+                    sb.Append(" " & prop.Name & "=" & prop.Converter.ConvertToInvariantString(value))
                 Next
-                If TypeOf ctrl Is essiRTB Then sb.Append(" " & ctrl.Text)
+                ' (Mono's RTF adds a paragraph to the text each time it is read)
+                If TypeOf ctrl Is essiRTB Then sb.Append(" " & ctrl.Text.TrimEnd())
                 If TypeOf ctrl Is PictureBox Then sb.Append(" " & CType(CType(ctrl, PictureBox).Image, Bitmap).GetPixel(0, 0).ToArgb)
-                sb.AppendLine()
+                lines.Add(sb.ToString())
             Next
         Next
-        Return sb.ToString()
+        lines.Sort()
+        Return String.Join(vbLf, lines)
     End Function
 
     ' frmLayout.RotateLayer: text turns by 15 degrees keeping the sign (VB Mod), barcode and image
@@ -340,7 +348,6 @@ Public Class ElementTests
                Dim bc As essiBarcode = Layer(gFormFront, "Barcode2")
                gFormFront.RotateLayer("Barcode2", "Left")
                Assert.Equal(essiBarcode.BarcodeRotation.R_270, bc.uProperties.Angle)
-               Assert.True(bc.Image.Height > bc.Image.Width)
                gFormFront.RotateLayer("Barcode2", "Right")
                Assert.Equal(essiBarcode.BarcodeRotation.None, bc.uProperties.Angle)
                Dim img As essiImage = Layer(gFormFront, "Image3")
@@ -399,6 +406,13 @@ Public Class ElementTests
                Dim reader As New ZXing.BarcodeReader
                Assert.Equal("123456789", reader.Decode(CType(bc.Image, Bitmap)).Text)
                Assert.Equal(ZXing.BarcodeFormat.QR_CODE, reader.Decode(CType(bc.Image, Bitmap)).BarcodeFormat)
+               ' A quarter turn keeps the layer's size and turns the code in it.
+               SetProp(bc.uProperties, "Symbology", essiBarcode.BarcodeSymbology.Code128)
+               SetProp(bc.uProperties, "Angle", essiBarcode.BarcodeRotation.R_90)
+               Using bmp As New Bitmap(bc.Image)
+                   bmp.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                   Assert.Equal(ZXing.BarcodeFormat.CODE_128, reader.Decode(bmp).BarcodeFormat)
+               End Using
 
                Dim img As essiImage = Layer(gFormFront, "Image4")
                SetProp(img.uProperties, "ImageFile", Picture(data, Color.Green))

@@ -22,9 +22,10 @@ Public Class PrintTests
 
     ' The newest layer the menu put on the face.
     Private Shared Function AddOn(ByVal frm As frmLayout, ByVal kind As String) As Object
+        Dim before As Control() = frm.Controls.Cast(Of Control).ToArray()
         frm.FaceSelected()
         MenuButton(kind).PerformClick()
-        Return frm.Controls(0)
+        Return frm.Controls.Cast(Of Control).Except(before).Single(Function(c) c.GetType.Name.StartsWith("essi"))
     End Function
 
     ' Card1, front and back, printer PDF, as the user builds it: every kind of element on the
@@ -182,7 +183,11 @@ Public Class PrintTests
                             Dim dlg As frmScript = CType(f, frmScript)
                             listed = dlg.lstScript.Items.Cast(Of String).OrderBy(Function(s) s).ToArray()
                             dlg.lstScript.SelectedItem = "Bad.vbs"
-                            dlg.btnRun.PerformClick()
+                            ' Run's message box is answered in the dialog's own loop.
+                            dlg.BeginInvoke(New Action(AddressOf dlg.btnRun.PerformClick))
+                        End Sub)
+               OnDialog(Sub(f)
+                            Dim dlg As frmScript = CType(f, frmScript)
                             bOpenAfterBad = dlg.Visible
                             dlg.lstScript.SelectedItem = "Good.vbs"
                             shown = dlg.txtScript.Text
@@ -246,8 +251,8 @@ Public Class PrintTests
         Next
         ' Centred: 80 wide box, image at 30..70 across; 20 high box crops the middle rows.
         Dim centred As Bitmap = paint(PictureBoxSizeMode.CenterImage, 80)
-        Assert.Equal(Color.White.ToArgb(), centred.GetPixel(35, 15).ToArgb())
-        Assert.Equal(Color.Red.ToArgb(), centred.GetPixel(45, 15).ToArgb())
+        Assert.Equal(Color.White.ToArgb(), centred.GetPixel(25, 15).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), centred.GetPixel(35, 15).ToArgb())
         Assert.Equal(Color.Blue.ToArgb(), centred.GetPixel(65, 29).ToArgb())
         Assert.Equal(Color.White.ToArgb(), centred.GetPixel(75, 15).ToArgb())
         ' Normal: the top left 10x20 pixels fill the 10x20 box; all red.

@@ -123,7 +123,7 @@ Public Class RenderTests
         Using bmp As New Bitmap(40, 40), g As Graphics = Graphics.FromImage(bmp)
             g.Clear(c)
             If Not c2.IsEmpty Then g.FillRectangle(New SolidBrush(c2), 20, 0, 20, 40)
-            bmp.Save(strFile)
+            bmp.Save(strFile.Replace("\"c, Path.DirectorySeparatorChar))
         End Using
         Return strFile
     End Function
@@ -308,7 +308,6 @@ Public Class RenderTests
                    Using dlg As New frmCondition
                        dlg.Show()
                        For i As Integer = 0 To edits(kind).Length - 1 Step 2
-                           File.AppendAllText("/tmp/h7/progress.txt", kind & " write " & edits(kind)(i) & vbLf)
                            rules.Add(WriteRule(dlg, "v", "=", "1", edits(kind)(i), edits(kind)(i + 1)))
                        Next
                    End Using
@@ -317,10 +316,10 @@ Public Class RenderTests
                    DoubleClickRow(0)
                    Dim plain As String = Look(gRenderFront.Controls(layer.Name))
                    For Each rule As String In rules
-                       File.AppendAllText("/tmp/h7/progress.txt", rule & vbLf)
                        UpdateConditions(strPath, rule & "|")
                        DoubleClickRow(0)
                        Assert.True(plain <> Look(gRenderFront.Controls(layer.Name)), rule)
+                       If rule.Contains("ImageFile") Then Assert.True(CType(CType(gRenderFront.Controls(layer.Name), PictureBox).Image, Bitmap).GetPixel(2, 20).R > 200)
                    Next
                    UpdateConditions(strPath, "")
                    MainForm.WeltevelMenu1.chkMain.Checked = False
@@ -329,3 +328,4 @@ Public Class RenderTests
     End Sub
 
 End Class
+

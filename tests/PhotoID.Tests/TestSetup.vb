@@ -26,6 +26,7 @@ Public Module TestSetup
     Private ReadOnly dialogAnswers As New ConcurrentQueue(Of Action(Of Form))
     Private ReadOnly boxReplies As New ConcurrentQueue(Of String)
     Private started As Boolean = False
+    Private stuck As ManualResetEventSlim
 
     ''' <summary>The texts of the message boxes shown since the last Start.</summary>
     Public ReadOnly Messages As New List(Of String)
@@ -43,18 +44,20 @@ Public Module TestSetup
             work()
             Exit Sub
         End If
+        ' A job that never ended (a test left a dialog or loop open) fails the later tests at once.
+        If stuck IsNot Nothing AndAlso Not stuck.IsSet Then Throw New TimeoutException("PhotoID's UI thread is still blocked by an earlier test")
         Dim failure As ExceptionDispatchInfo = Nothing
-        Using done As New ManualResetEventSlim()
-            jobs.Add(Sub()
-                         Try
-                             work()
-                         Catch ex As Exception
-                             failure = ExceptionDispatchInfo.Capture(ex)
-                         End Try
-                         done.Set()
-                     End Sub)
-            If Not done.Wait(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("PhotoID's UI thread is blocked")
-        End Using
+        Dim done As New ManualResetEventSlim()
+        stuck = done
+        jobs.Add(Sub()
+                     Try
+                         work()
+                     Catch ex As Exception
+                         failure = ExceptionDispatchInfo.Capture(ex)
+                     End Try
+                     done.Set()
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("PhotoID's UI thread is blocked")
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
