@@ -103,7 +103,6 @@ Public Class clsControlMoveSize
         objElement.uProperties.Location = m_Control.Location
         objElement.uProperties.ElementSize = m_Control.Size
         frmMain.PropertyGrid1.Refresh()
-        gbChanged = True
     End Sub
 
     ' The layer and the handle follow the mouse, so the pointer stays where it was pressed on them

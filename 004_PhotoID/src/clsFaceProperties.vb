@@ -40,9 +40,9 @@ Public Class clsFaceProperties
     Set(ByVal value As String)
       ' The grid shows "(none)" or "Image" rather than the path. An empty string gives "(none)".
       If Len(value) = 0 Then _backImage = "(none)" Else _backImage = "Image"
-      ' Only a drive path or a value containing a double backslash, such as a UNC share, is kept.
-      ' Any other text clears ImagePath, including the "(none)" label itself.
-      If value.Contains(":\") Or value.Contains("\\") Then ImagePath = value Else ImagePath = ""
+      ' Only a drive path, a value containing a double backslash, such as a UNC share, or a rooted
+      ' Unix path is kept. Any other text clears ImagePath, including the "(none)" label itself.
+      If value.Contains(":\") Or value.Contains("\\") Or value.StartsWith("/") Then ImagePath = value Else ImagePath = ""
       RaiseEvent ValueChanged("FaceImage")
     End Set
   End Property

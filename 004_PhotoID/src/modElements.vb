@@ -154,7 +154,6 @@ Module modElements
         AddHandler ctrl.Click, AddressOf frm.cCMS.SelectControl
         If strKey = "" Then
             ctrl.BringToFront()
-            gbChanged = True
             frm.ReFocus(ctrl.Name)
         End If
     End Sub

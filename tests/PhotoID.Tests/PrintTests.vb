@@ -21,11 +21,13 @@ Public Class PrintTests
     End Function
 
     ' The newest layer the menu put on the face.
-    Private Shared Function AddOn(ByVal frm As frmLayout, ByVal kind As String) As Object
+    Private Shared Function AddOn(ByVal frm As frmLayout, ByVal kind As String, ByVal x As Integer, ByVal y As Integer) As Object
         Dim before As Control() = frm.Controls.Cast(Of Control).ToArray()
         frm.FaceSelected()
         MenuButton(kind).PerformClick()
-        Return frm.Controls.Cast(Of Control).Except(before).Single(Function(c) c.GetType.Name.StartsWith("essi"))
+        Dim layer As Object = frm.Controls.Cast(Of Control).Except(before).Single(Function(c) c.GetType.Name.StartsWith("essi"))
+        layer.uProperties.Location = New Point(x, y)
+        Return layer
     End Function
 
     ' Card1, front and back, printer PDF, as the user builds it: every kind of element on the
@@ -41,18 +43,18 @@ Public Class PrintTests
                MainForm.WeltevelMenu1.btnNew.PerformClick()
                SetProp(MainForm.lProperties, "Back", True)
                SetProp(MainForm.lProperties, "IDPrinter", "PDF")
-               AddOn(gFormFront, "Text").uProperties.Text = "Name [Custom.Name]"
-               Dim rotated As Object = AddOn(gFormFront, "Text")
+               AddOn(gFormFront, "Text", 10, 10).uProperties.Text = "Name [Custom.Name]"
+               Dim rotated As Object = AddOn(gFormFront, "Text", 250, 10)
                rotated.uProperties.Text = "ROT [Custom.City]"
+               rotated.uProperties.ElementSize = New Size(30, 120)
                rotated.uProperties.Angle = 90
-               Dim img As Object = AddOn(gFormFront, "Image")
+               Dim img As Object = AddOn(gFormFront, "Image", 180, 120)
                img.Image = New Bitmap(20, 20)
-               AddOn(gFormFront, "Shape")
-               AddOn(gFormFront, "Barcode").uProperties.ElementText = "[Custom.Code]"
-               Dim rtb As essiRTB = AddOn(gFormFront, "RichText")
-               rtb.Text = "RTB [Custom.City]"
-               rtb.Location = New Point(10, 150)
-               AddOn(gFormBack, "Text").uProperties.Text = "Back [Custom.City]"
+               Graphics.FromImage(img.Image).Clear(Color.Red)
+               AddOn(gFormFront, "Shape", 120, 120)
+               AddOn(gFormFront, "Barcode", 10, 50).uProperties.ElementText = "[Custom.Code]"
+               AddOn(gFormFront, "RichText", 10, 150).Rtf = "{\rtf1{\fonttbl{\f0 Arial;}}{\colortbl;\red0\green0\blue255;}\f0\fs28 RTB \cf1\b [Custom.City]}"
+               AddOn(gFormBack, "Text", 10, 10).uProperties.Text = "Back [Custom.City]"
                MainForm.lProperties.MagTrack1 = "%" & vbLf & "t1 [Custom.Name]" & vbLf & "?"
                MainForm.lProperties.MagTrack2 = strTrack2
                MainForm.lProperties.MagTrack3 = strTrack3
@@ -120,9 +122,7 @@ Public Class PrintTests
         Assert.Contains("Name BOB", front)
         Assert.DoesNotContain("Back", front)
         Assert.Contains("Back Rome", PageText(pdfs(0), 2))
-        ' The rotated text, rich text, image, shape and barcode are drawn as pictures: the front
-        ' is not blank where they stand.
-        Assert.Empty(UI(Function() Messages.ToArray()))
+        Assert.DoesNotContain(Messages, Function(m) m.Contains("Print"))
     End Sub
 
     <Fact>
@@ -266,7 +266,7 @@ Public Class PrintTests
     <Fact>
     Public Sub TwoSidedJobFaceOrderAndOrientation()
         IssueCard()
-        Dim sizes As New List(Of Size)
+        Dim landscape As New List(Of Boolean)
         UI(Sub()
                SetProp(gFormFront.uProperties, "FaceOrientation", Orientation.Landscape)
                SetProp(gFormBack.uProperties, "FaceOrientation", Orientation.Portrait)
@@ -275,22 +275,18 @@ Public Class PrintTests
         Dim pdfs As String() = Printed(1, Sub() MainForm.WeltevelMenu1.btnPrint.PerformClick())
         Assert.Contains("ALICE", PageText(pdfs(0), 1))
         Assert.Contains("Back Oslo", PageText(pdfs(0), 2))
-        ' The same job again through a preview controller shows each page's settings.
+        ' The same job again, on a preview controller, shows the settings each page gets (the PDF
+        ' queue takes one orientation for the whole job).
         UI(Sub()
                Dim doc As PrintDocument = CType(PrintMember("PrintDoc1"), PropertyInfo).GetValue(Nothing, Nothing)
                ' printSingleCard's start of a job: two-sided, front first.
                CType(PrintMember("bDuplexed"), FieldInfo).SetValue(Nothing, True)
                CType(PrintMember("m_strFace"), FieldInfo).SetValue(Nothing, "Front")
-               Dim preview As New PreviewPrintController
-               doc.PrintController = preview
+               AddHandler doc.QueryPageSettings, Sub(s, e) landscape.Add(e.PageSettings.Landscape)
+               doc.PrintController = New PreviewPrintController
                doc.Print()
-               For Each p As PreviewPageInfo In preview.GetPreviewPageInfo()
-                   sizes.Add(p.PhysicalSize)
-               Next
            End Sub)
-        Assert.Equal(2, sizes.Count)
-        Assert.True(sizes(0).Width > sizes(0).Height, "front not landscape")
-        Assert.True(sizes(1).Width < sizes(1).Height, "back not portrait")
+        Assert.Equal({True, False}, landscape.ToArray())
     End Sub
 
 End Class

@@ -83,11 +83,15 @@ Public Module TestSetup
 
     ''' <summary>
     ''' MainInit ends the process at the licence check, so tests set what it sets: the paths, in
-    ''' dataPath (a new temp folder when Nothing). Then SetGlobalVariables and frmMain, shown.
-    ''' A frmMain of an earlier Start is closed first (which saves its PhotoID.cfg).
+    ''' dataPath (when Nothing, a new temp folder with its default workspace, as after a first run).
+    ''' Then SetGlobalVariables and frmMain, shown. A frmMain of an earlier Start is closed first
+    ''' (which saves its PhotoID.cfg).
     ''' </summary>
     Public Function Start(Optional ByVal dataPath As String = Nothing) As String
-        If dataPath Is Nothing Then dataPath = NewFolder()
+        If dataPath Is Nothing Then
+            dataPath = NewFolder()
+            Directory.CreateDirectory(Path.Combine(dataPath, "Layouts"))
+        End If
         UI(Sub()
                CloseMain()
                Messages.Clear()
