@@ -15,4 +15,14 @@ Partial Class essiRTB
         Return charTo
     End Function
 
+    ''' <summary>
+    ''' Mono's RichTextBox drops the fonts and colours of rich text set before its handle exists
+    ''' (a layer loaded or rendered before it is on the face); they are set again here.
+    ''' </summary>
+    Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+        Dim strRtf As String = Me.Rtf
+        MyBase.OnHandleCreated(e)
+        Me.Rtf = strRtf
+    End Sub
+
 End Class

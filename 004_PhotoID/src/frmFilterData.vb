@@ -5,7 +5,9 @@ Public Class frmFilterData
     End Sub
 
     Private Sub btCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancel.Click
-        Me.Dispose()
+        ' Closed, not disposed, inside its modal loop: under Mono a dialog disposed there leaves the
+        ' main window disabled. Its opener (weltevelMenu.btnFilter) disposes it.
+        Me.Close()
     End Sub
 
     Private Sub addColumnName(ByVal lstControl As ListBox, ByVal grdControl As DataGridView)
@@ -146,7 +148,7 @@ Public Class frmFilterData
             ' empty result leaves the grid filter unchanged.
             Call frmMain.doDataFilter(txtResult.Text.Replace(vbCrLf, " "))
         End If
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 End Class

@@ -168,7 +168,14 @@ Public Class frmPic
                 End If
                 ds_ip = ds_Webcam.Click()
                 'pass in width and height so a bitmap object can be created.   
-                Dim bmp As New Bitmap(ds_Webcam.Width, ds_Webcam.Height, ds_Webcam.Stride, System.Drawing.Imaging.PixelFormat.Format24bppRgb, ds_ip)
+                ' The frame is copied into the bitmap's own memory: under Mono a bitmap that wraps
+                ' 24-bit memory it does not own is not drawn.
+                Dim bmp As New Bitmap(ds_Webcam.Width, ds_Webcam.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+                Dim bmpData As BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.WriteOnly, bmp.PixelFormat)
+                Dim frame(ds_Webcam.Stride * ds_Webcam.Height - 1) As Byte
+                Marshal.Copy(ds_ip, frame, 0, frame.Length)
+                Marshal.Copy(frame, 0, bmpData.Scan0, frame.Length)
+                bmp.UnlockBits(bmpData)
                 ' The capture buffer holds its rows bottom-up.
                 bmp.RotateFlip(RotateFlipType.RotateNoneFlipY)
                 picCam.Image = New Bitmap(bmp)
@@ -280,7 +287,7 @@ Public Class frmPic
                     Return False
                 End If
             End If
-            croppedBitmap.Save(m_ResultImage)
+            croppedBitmap.Save(m_ResultImage.Replace("\"c, Path.DirectorySeparatorChar))
             Return True
         Catch exp As Exception
             MsgBox("Save image failed. ")

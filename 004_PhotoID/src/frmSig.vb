@@ -208,7 +208,7 @@ Public Class frmSig
         Marshal.Copy(bits, 0, pBits, imgHeight * stride)
         bmp.UnlockBits(bmpData)
 
-        bmp.Save(filename, ImageFormat.Gif)
+        bmp.Save(filename.Replace("\"c, IO.Path.DirectorySeparatorChar), ImageFormat.Gif)
 
         bmpCopy.Dispose()
         bmp.Dispose()

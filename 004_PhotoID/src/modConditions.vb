@@ -35,7 +35,6 @@ Module modConditions
         Next
         If rules.Length > 0 Then sNew &= sKey & rules & vbLf
         gConditions = sNew
-        gbChanged = True
     End Sub
 
     ''' <summary>

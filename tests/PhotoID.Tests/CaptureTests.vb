@@ -48,6 +48,11 @@ Public Class CaptureTests
         Return MainForm.tssWorkspace.Text & gCurrLayout & "_images\"
     End Function
 
+    ' A picture saved in the layout's _images folder (read through the file system, which maps "\").
+    Private Shared Function Saved(ByVal name As String) As Bitmap
+        Return New Bitmap(New MemoryStream(File.ReadAllBytes(Images() & name)))
+    End Function
+
     Private Shared Function RecordValue(ByVal field As String) As String
         Dim dt As New DataTable
         ' The Jet stand-in keeps the layout's database as an SQLite file.
@@ -124,7 +129,7 @@ Public Class CaptureTests
                frm.btnAccept.PerformClick()
                Assert.False(frm.Visible)
                Assert.True(MainForm.pnlDB.Enabled)
-               Using img As New Bitmap(Images() & "Ann.jpg")
+               Using img As Bitmap = Saved("Ann.jpg")
                    Assert.Equal(New Size(frm.pnlImage.Width - 17, frm.pnlImage.Height - 17), img.Size)
                End Using
                Assert.NotNull(CType(gRenderFront.Controls("Camera1"), PictureBox).Image)
@@ -231,8 +236,8 @@ Public Class CaptureTests
                             frm.btnAccept.PerformClick()
                         End Sub)
                ClickLayer("Signature2")
-               File.WriteAllLines("/tmp/h5msgs.txt", Messages) : Assert.Empty(Messages)
-               Using img As Image = Image.FromFile(Images() & "Ann.gif")
+               Assert.Empty(Messages)
+               Using img As Bitmap = Saved("Ann.gif")
                    Assert.Equal(ImageFormat.Gif, img.RawFormat)
                    Assert.Equal(New Size(500, 150), img.Size)
                End Using
@@ -335,9 +340,11 @@ Public Class CaptureTests
                frm.btnPreview.PerformClick()
                Mouse(frm.picCam, "Down", New Point(1000, 1000))
                Mouse(frm.picCam, "Move", New Point(0, 0))
-               Assert.Equal(New Point(frm.pnlImage.Width - 17 - 800, frm.pnlImage.Height - 17 - 800), frm.picCam.Location)
+               ' The view is at the image's bottom right corner (the scroll bars take 16 or 17 pixels).
+               Assert.InRange(frm.picCam.Right, frm.pnlImage.Width - 17, frm.pnlImage.Width - 16)
+               Assert.InRange(frm.picCam.Bottom, frm.pnlImage.Height - 17, frm.pnlImage.Height - 16)
                frm.btnAccept.PerformClick()
-               Using img As New Bitmap(Images() & "Ann.jpg")
+               Using img As Bitmap = Saved("Ann.jpg")
                    Assert.True(Near(img.GetPixel(5, 5), Color.Yellow))
                    Assert.True(Near(img.GetPixel(img.Width - 5, img.Height - 5), Color.Yellow))
                End Using

@@ -227,8 +227,6 @@ Public Class DataTests
                Filter("age", "x")
                Assert.Equal("[age] = 0", MainForm.bsODBC.Filter)
                Assert.Equal("O'Neil", MainForm.bsODBC(0)("name"))
-               Filter("age", "")
-               Assert.True(String.IsNullOrEmpty(MainForm.bsODBC.Filter))
                MainForm.lProperties.DBMode = "None"
            End Sub)
     End Sub

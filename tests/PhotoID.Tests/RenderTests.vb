@@ -191,9 +191,11 @@ Public Class RenderTests
                         End Sub)
                MainForm.WeltevelMenu1.btnCondition.PerformClick()
                MainForm.WeltevelMenu1.btnSave.PerformClick()
+               ' Saved as another layout, which reopens it from the file.
                gConditions = ""
-               gLayout2Open = "Card1"
-               LoadLayout()
+               OnDialog(Typed("Card2"))
+               MainForm.WeltevelMenu1.btnSaveAs.PerformClick()
+               Assert.Equal("Card2", gCurrLayout)
                MainForm.WeltevelMenu1.chkMain.Checked = True
                DoubleClickRow(0)
                Assert.Equal(Color.Red.ToArgb, gRenderFront.Controls("Text1").BackColor.ToArgb)

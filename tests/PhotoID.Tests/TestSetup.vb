@@ -108,6 +108,8 @@ Public Module TestSetup
                gIsOpened = False
                gFormFront = Nothing
                gFormBack = Nothing
+               gRenderFront = Nothing
+               gRenderBack = Nothing
                SetGlobalVariables()
                MainForm.Show()
                started = True
