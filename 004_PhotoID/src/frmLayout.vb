@@ -408,8 +408,13 @@ Public Class frmLayout
         '' of the form's client area
         Dim bitmap1 As New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height, g)
         g.Dispose()
-        '' The face and its elements paint themselves into the bitmap (no copy from the screen)
+        '' The face and its elements paint themselves into the bitmap (no copy from the screen).
+        '' Mono's DrawToBitmap leaves out child controls, so the grid panel and each element are
+        '' drawn in their places, the backmost first.
         Me.DrawToBitmap(bitmap1, New Rectangle(0, 0, bitmap1.Width, bitmap1.Height))
+        For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+            If Me.Controls(i).Visible Then Me.Controls(i).DrawToBitmap(bitmap1, Me.Controls(i).Bounds)
+        Next
         '' Save the Bitmap to a file (GDI+ opens the path itself, so "\" is made the system's separator)
         bitmap1.Save(strSavePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
         bitmap1.Dispose()

@@ -83,6 +83,13 @@ Public Class CaptureTests
         Mouse(pad, "Up", points.Last())
     End Sub
 
+    ' The dark pixels of the pad's signature image.
+    Private Shared Function Ink(ByVal pad As Topaz.SigPlusNET) As Integer
+        Using bmp As Bitmap = pad.GetSigImage()
+            Return Enumerable.Range(0, bmp.Width * bmp.Height).Count(Function(i) bmp.GetPixel(i Mod bmp.Width, i \ bmp.Width).R < 128)
+        End Using
+    End Function
+
     Private Shared Function Hide(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return obj.GetType().GetMethod(name, Hidden).Invoke(obj, args)
     End Function
@@ -131,8 +138,9 @@ Public Class CaptureTests
                Assert.True(MainForm.pnlDB.Enabled)
                Using img As Bitmap = Saved("Ann.jpg")
                    Assert.Equal(New Size(frm.pnlImage.Width - 17, frm.pnlImage.Height - 17), img.Size)
+                   ' The card shows the new photo in place of the layer's placeholder.
+                   Assert.Equal(img.Size, CType(gRenderFront.Controls("Camera1"), PictureBox).Image.Size)
                End Using
-               Assert.NotNull(CType(gRenderFront.Controls("Camera1"), PictureBox).Image)
            End Sub)
         Assert.Equal("Ann.jpg", RecordValue("PhotoLink"))
     End Sub
@@ -241,7 +249,7 @@ Public Class CaptureTests
                    Assert.Equal(ImageFormat.Gif, img.RawFormat)
                    Assert.Equal(New Size(500, 150), img.Size)
                End Using
-               Assert.NotNull(CType(gRenderFront.Controls("Signature2"), PictureBox).Image)
+               Assert.Equal(New Size(500, 150), CType(gRenderFront.Controls("Signature2"), PictureBox).Image.Size)
            End Sub)
         Assert.Equal("Ann.gif", RecordValue("SignatureLink"))
     End Sub
@@ -249,19 +257,21 @@ Public Class CaptureTests
     <Fact>
     Public Sub SignatureClearedThenCancelled_SavesNothing()
         IssueCard()
+        Dim inked As New List(Of Integer)
         UI(Sub()
                OnDialog(Sub(f)
                             Dim frm As frmSig = CType(f, frmSig)
                             Draw(frm.SigPlusNET1, New Point(20, 20), New Point(200, 100))
+                            inked.Add(Ink(frm.SigPlusNET1))
                             frm.btnClear.PerformClick()
-                            Using bmp As Bitmap = frm.SigPlusNET1.GetSigImage()
-                                Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
-                            End Using
+                            inked.Add(Ink(frm.SigPlusNET1))
                             frm.btnCancel.PerformClick()
                         End Sub)
                ClickLayer("Signature2")
                Assert.False(File.Exists(Images() & "Ann.gif"))
            End Sub)
+        Assert.True(inked(0) > 100)
+        Assert.Equal(0, inked(1))
         Assert.Equal("", RecordValue("SignatureLink"))
     End Sub
 
@@ -269,34 +279,35 @@ Public Class CaptureTests
     Public Sub SignatureFromFileIsCopiedUnchanged()
         IssueCard()
         Dim strFile As String = Quarters(120, 40, "sig.gif")
+        Dim shown As Boolean
         UI(Sub()
-               OnDialog(Sub(f)
-                            Dim frm As frmSig = CType(f, frmSig)
-                            frm.btnOpen.PerformClick()
-                            Assert.True(frm.picSig.Visible)
-                            frm.btnAccept.PerformClick()
-                        End Sub)
+               ' The file dialog opens from within the modal frmSig: the next answers take it.
+               OnDialog(Sub(f) f.BeginInvoke(New Action(AddressOf CType(f, frmSig).btnOpen.PerformClick)))
                OnDialog(OpenFile(strFile))
+               OnDialog(Sub(f)
+                            shown = CType(f, frmSig).picSig.Visible
+                            CType(f, frmSig).btnAccept.PerformClick()
+                        End Sub)
                ClickLayer("Signature2")
                Assert.Equal(File.ReadAllBytes(strFile), File.ReadAllBytes(Images() & "Ann.gif"))
                Assert.False(File.Exists(strFile & "old"))
            End Sub)
+        Assert.True(shown)
         Assert.Equal("Ann.gif", RecordValue("SignatureLink"))
     End Sub
 
     <Fact>
     Public Sub PadNotConnectedGivesTheMessageAndTakesNoPen()
         IssueCard()
+        Dim state As Integer = -1, inked As Integer = -1
         Environment.SetEnvironmentVariable("TOPAZ_SIGPAD_CONNECTED", "0")
         Try
             UI(Sub()
                    OnDialog(Sub(f)
                                 Dim frm As frmSig = CType(f, frmSig)
-                                Assert.Equal(0, frm.SigPlusNET1.GetTabletState())
+                                state = frm.SigPlusNET1.GetTabletState()
                                 Draw(frm.SigPlusNET1, New Point(20, 20), New Point(200, 100))
-                                Using bmp As Bitmap = frm.SigPlusNET1.GetSigImage()
-                                    Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
-                                End Using
+                                inked = Ink(frm.SigPlusNET1)
                                 frm.btnCancel.PerformClick()
                             End Sub)
                    ClickLayer("Signature2")
@@ -305,6 +316,8 @@ Public Class CaptureTests
         Finally
             Environment.SetEnvironmentVariable("TOPAZ_SIGPAD_CONNECTED", Nothing)
         End Try
+        Assert.Equal(0, state)
+        Assert.Equal(0, inked)
     End Sub
 
     ' fitImage caps each side at 1280 keeping the ratio, then grows the image to cover the panel;

@@ -67,6 +67,8 @@ Public Class StartTests
         Assert.Contains("Card1 successfully saved.", Messages)
         Using bmp As New Bitmap(Layouts(data, "Card1_images", "me.bmp"))
             Assert.Equal(UI(Function() gFormFront.ClientSize), bmp.Size)
+            ' The face's grid is in the picture, not only the form's plain background.
+            Assert.True(Enumerable.Range(0, bmp.Width).Select(Function(x) bmp.GetPixel(x, 21).ToArgb).Distinct.Count > 1)
         End Using
     End Sub
 
