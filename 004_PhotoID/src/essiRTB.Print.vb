@@ -10,7 +10,9 @@ Partial Class essiRTB
     Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
         Using bmp As New Bitmap(Me.Width, Me.Height)
             Me.DrawToBitmap(bmp, New Rectangle(0, 0, Me.Width, Me.Height))
-            e.Graphics.DrawImage(bmp, Me.Left, Me.Top, Me.Width, Me.Height)
+            ' Drawn as modPrint draws the pictures, so it keeps its place among them.
+            e.Graphics.DrawImage(bmp, New RectangleF(Me.Left, Me.Top, Me.Width, Me.Height), _
+                New RectangleF(0, 0, Me.Width, Me.Height), GraphicsUnit.Pixel)
         End Using
         Return charTo
     End Function

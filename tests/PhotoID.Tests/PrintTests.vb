@@ -105,6 +105,17 @@ Public Class PrintTests
         Return CInt(Run("pdfinfo", """" & pdf & """").Split({vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Pages:")).Substring(6))
     End Function
 
+    ' Page 1 as a picture at 72 dpi, where the PDF queue puts a unit of the face on a pixel.
+    Private Shared Function PagePicture(ByVal pdf As String) As Bitmap
+        Dim png As String = Path.Combine(NewFolder(), "page")
+        Run("pdftoppm", String.Format("-r 72 -f 1 -l 1 -singlefile -png ""{0}"" ""{1}""", pdf, png))
+        Return New Bitmap(png & ".png")
+    End Function
+
+    Private Shared Function Inked(ByVal page As Bitmap, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer) As Boolean
+        Return Enumerable.Range(x, w).Any(Function(i) Enumerable.Range(y, h).Any(Function(j) page.GetPixel(i, j).GetBrightness() < 0.4))
+    End Function
+
     Private Shared Function PrintMember(ByVal name As String) As MemberInfo
         Return GetType(frmMain).Assembly.GetType("PhotoID.modPrint").GetMember(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static)(0)
     End Function
@@ -122,6 +133,13 @@ Public Class PrintTests
         Assert.Contains("Name BOB", front)
         Assert.DoesNotContain("Back", front)
         Assert.Contains("Back Rome", PageText(pdfs(0), 2))
+        ' Rotated text, barcode, rich text, shape and image are drawn as pictures, in place.
+        Dim page As Bitmap = PagePicture(pdfs(0))
+        Assert.True(Inked(page, 250, 10, 30, 120), "rotated text")
+        Assert.True(Inked(page, 10, 50, 150, 50), "barcode")
+        Assert.True(Inked(page, 10, 150, 100, 40), "rich text")
+        Assert.True(Inked(page, 118, 125, 5, 20), "shape")
+        Assert.Equal(Color.Red.ToArgb(), page.GetPixel(230, 180).ToArgb())
         Assert.DoesNotContain(Messages, Function(m) m.Contains("Print"))
     End Sub
 

@@ -78,13 +78,18 @@ Public Class StartTests
         NewLayout("Card1")
         UI(Sub() MainForm.WeltevelMenu1.btnSave.PerformClick())
         NewLayout("Card2")
-        Dim listed As String() = Nothing, preview As String = Nothing
+        Dim listed As String() = Nothing, preview As Image = Nothing
         UI(Sub()
                OnDialog(Sub(f)
                             Dim dlg As frmOpen = CType(f, frmOpen)
                             listed = dlg.lstLayout.Items.Cast(Of String).OrderBy(Function(s) s).ToArray()
                             dlg.lstLayout.SelectedItem = "Card1"
-                            preview = dlg.PictureBox1.ImageLocation
+                            ' The preview loads in the background.
+                            Dim t0 As Date = Now
+                            Do While dlg.PictureBox1.Image Is Nothing OrElse dlg.PictureBox1.Image.Width <> 213 And Now < t0.AddSeconds(10)
+                                Application.DoEvents()
+                            Loop
+                            preview = dlg.PictureBox1.Image
                             Press("Open")(f)
                         End Sub)
                MainForm.WeltevelMenu1.btnOpen.PerformClick()
@@ -92,7 +97,7 @@ Public Class StartTests
                Assert.Equal("Card1", MainForm.tvProperty.Nodes(0).Text)
            End Sub)
         Assert.Equal({"Card1", "Card2"}, listed)
-        Assert.True(File.Exists(preview), preview)
+        Assert.Equal(New Size(213, 337), preview.Size)
     End Sub
 
     <Fact>
