@@ -1,8 +1,9 @@
 ' Stand-in for the DirectShow webcam capture class (a device that is not on this machine),
-' compiled into PhotoID. Webcam N shows, and hands out as its frames, the image file named by the
-' environment variable PHOTOID_WEBCAM_FRAME or, failing that, the appSettings key
-' "Capture.Frame" of the program's configuration. The file is read again at each Click, so a
-' changed file is a new frame. With no such file there is no webcam and New fails.
+' compiled into PhotoID. Its one webcam, index 0 ("Webcam:0"), shows in the preview box, and hands
+' out as its frames, the image file named by the environment variable PHOTOID_WEBCAM_FRAME or,
+' failing that, the appSettings key "Capture.Frame" of the program's configuration. The file is
+' read again at each Click, so a changed file is a new frame. With no such file, or another
+' index, there is no webcam and New fails.
 Imports System.Configuration
 Imports System.Drawing.Imaging
 Imports System.IO

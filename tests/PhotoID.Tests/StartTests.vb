@@ -86,7 +86,7 @@ Public Class StartTests
                             dlg.lstLayout.SelectedItem = "Card1"
                             ' The preview loads in the background.
                             Dim t0 As Date = Now
-                            Do While dlg.PictureBox1.Image Is Nothing OrElse dlg.PictureBox1.Image.Width <> 213 And Now < t0.AddSeconds(10)
+                            Do While (dlg.PictureBox1.Image Is Nothing OrElse dlg.PictureBox1.Image.Width <> 213) And Now < t0.AddSeconds(10)
                                 Application.DoEvents()
                             Loop
                             preview = dlg.PictureBox1.Image
