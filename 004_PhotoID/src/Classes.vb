@@ -82,6 +82,91 @@ Public MustInherit Class clsElementProperties
     End Sub
 End Class
 
+''' <summary>
+''' What the camera and signature layers share: the place of a picture the card gets when it is
+''' issued. At design time it shows a frame with strCaption, turned as the picture will be.
+''' </summary>
+Public MustInherit Class essiPlaceholder
+    Inherits PictureBox
+
+    ' Same order as RotateFlipType.
+    Public Enum ImgRotation
+        None
+        R_90
+        R_180
+        R_270
+        FlipX
+        FlipX_R90
+        FlipX_R180
+        FlipX_R270
+    End Enum
+
+    Public WithEvents uProperties As clsPlaceholderProperties
+    Private m_strCaption As String
+
+    Protected Sub New(ByVal uProps As clsPlaceholderProperties, ByVal strCaption As String)
+        MyBase.New()
+        uProperties = uProps
+        m_strCaption = strCaption
+        Me.SizeMode = PictureBoxSizeMode.StretchImage
+        ApplyProperties()
+    End Sub
+
+    Private Sub ApplyProperties()
+        Me.Location = uProperties.Location
+        Me.Size = uProperties.ElementSize
+        Me.BorderStyle = uProperties.ElementBorder
+        ShowTurned(Me, PlaceholderImage(UnturnedSize(Me.Size, uProperties.Angle), m_strCaption & vbCrLf & uProperties.NamingLink), uProperties.Angle)
+    End Sub
+
+    Private Sub uProperties_ValueChanged(ByVal PropChange As String) Handles uProperties.ValueChanged
+        ' A move changes nothing else, and must not put back a size that is being changed too.
+        If PropChange = "Location" Then Me.Location = uProperties.Location Else ApplyProperties()
+    End Sub
+End Class
+
+Public MustInherit Class clsPlaceholderProperties
+    Inherits clsElementProperties
+
+    Private _Angle As essiPlaceholder.ImgRotation = essiPlaceholder.ImgRotation.None
+    Private _ElementBorder As BorderStyle = BorderStyle.None
+    Private _NamingLink As String = ""
+
+    Protected Sub New(ByVal strType As String, ByVal szDefault As Size)
+        MyBase.New(strType, szDefault)
+    End Sub
+
+    <ComponentModel.Category("Image"), ComponentModel.Description("Rotation and flip of the picture.")> _
+    Public Property Angle() As essiPlaceholder.ImgRotation
+        Get
+            Return _Angle
+        End Get
+        Set(ByVal value As essiPlaceholder.ImgRotation)
+            SetValue(_Angle, value, "Angle")
+        End Set
+    End Property
+
+    <ComponentModel.Category("Appearance"), ComponentModel.Description("Border around the picture.")> _
+    Public Property ElementBorder() As BorderStyle
+        Get
+            Return _ElementBorder
+        End Get
+        Set(ByVal value As BorderStyle)
+            SetValue(_ElementBorder, value, "ElementBorder")
+        End Set
+    End Property
+
+    <ComponentModel.Category("Data"), ComponentModel.Description("Field whose value names the picture file of a record.")> _
+    Public Property NamingLink() As String
+        Get
+            Return _NamingLink
+        End Get
+        Set(ByVal value As String)
+            SetValue(_NamingLink, value, "NamingLink")
+        End Set
+    End Property
+End Class
+
 Friend Module modElementDrawing
     ''' <summary>
     ''' A grey frame with a caption, standing for a picture the card gets when it is issued.
@@ -98,4 +183,22 @@ Friend Module modElementDrawing
         End Using
         Return bmp
     End Function
+
+    ''' <summary>
+    ''' The size to draw a picture at so that, turned by nAngle (a RotateFlipType), it fills szShown.
+    ''' </summary>
+    Friend Function UnturnedSize(ByVal szShown As Size, ByVal nAngle As Integer) As Size
+        If nAngle Mod 2 = 1 Then Return New Size(szShown.Height, szShown.Width)
+        Return szShown
+    End Function
+
+    ''' <summary>
+    ''' Turns bmp by nAngle (a RotateFlipType) and shows it in pb, freeing the picture shown before.
+    ''' </summary>
+    Friend Sub ShowTurned(ByVal pb As PictureBox, ByVal bmp As Bitmap, ByVal nAngle As Integer)
+        bmp.RotateFlip(CType(nAngle, RotateFlipType))
+        Dim imgOld As Image = pb.Image
+        pb.Image = bmp
+        If imgOld IsNot Nothing Then imgOld.Dispose()
+    End Sub
 End Module

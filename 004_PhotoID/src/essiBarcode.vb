@@ -42,8 +42,7 @@ Public Class essiBarcode
     Private Sub ApplyProperties()
         Me.Location = uProperties.Location
         Me.Size = uProperties.ElementSize
-        Dim bQuarter As Boolean = (uProperties.Angle = BarcodeRotation.R_90 Or uProperties.Angle = BarcodeRotation.R_270)
-        Dim szCode As Size = If(bQuarter, New Size(Me.Height, Me.Width), Me.Size)
+        Dim szCode As Size = UnturnedSize(Me.Size, uProperties.Angle)
         Dim bmp As Bitmap
         Try
             Dim writer As New ZXing.BarcodeWriter
@@ -56,10 +55,7 @@ Public Class essiBarcode
         Catch ex As Exception
             bmp = PlaceholderImage(szCode, uProperties.ElementText)
         End Try
-        bmp.RotateFlip(CType(uProperties.Angle, RotateFlipType))
-        Dim imgOld As Image = Me.Image
-        Me.Image = bmp
-        If imgOld IsNot Nothing Then imgOld.Dispose()
+        ShowTurned(Me, bmp, uProperties.Angle)
     End Sub
 
     Private Sub uProperties_ValueChanged(ByVal PropChange As String) Handles uProperties.ValueChanged

@@ -20,9 +20,8 @@ Module modElements
     Public Sub AddText(ByVal strFace As String, ByVal strKey As String)
         Dim ctrl As New essiText
         If strKey <> "" Then
+            LoadPlace(ctrl.uProperties, strKey)
             With ctrl.uProperties
-                .Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-                .ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
                 .Text = g_xmlLayout(strKey & ".Text")
                 .Border = CInt(g_xmlLayout(strKey & ".Border"))
                 .BackColor = Color.FromArgb(CInt(g_xmlLayout(strKey & ".BackColor")))
@@ -39,9 +38,8 @@ Module modElements
     Public Sub AddShape(ByVal strFace As String, ByVal strKey As String)
         Dim ctrl As New essiShape
         If strKey <> "" Then
+            LoadPlace(ctrl.uProperties, strKey)
             With ctrl.uProperties
-                .Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-                .ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
                 .BackColor = Color.FromArgb(CInt(g_xmlLayout(strKey & ".BackColor")))
                 .BorderColor = Color.FromArgb(CInt(g_xmlLayout(strKey & ".BorderColor")))
                 .BorderStyle = CInt(g_xmlLayout(strKey & ".BorderStyle"))
@@ -58,9 +56,8 @@ Module modElements
     Public Sub AddBarcode(ByVal strFace As String, ByVal strKey As String)
         Dim ctrl As New essiBarcode
         If strKey <> "" Then
+            LoadPlace(ctrl.uProperties, strKey)
             With ctrl.uProperties
-                .Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-                .ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
                 .Angle = CInt(g_xmlLayout(strKey & ".Angle"))
                 .ElementText = g_xmlLayout(strKey & ".ElementText")
                 .Symbology = CInt(g_xmlLayout(strKey & ".Symbology"))
@@ -72,9 +69,8 @@ Module modElements
     Public Sub AddImage(ByVal strFace As String, ByVal strKey As String)
         Dim ctrl As New essiImage
         If strKey <> "" Then
+            LoadPlace(ctrl.uProperties, strKey)
             With ctrl.uProperties
-                .Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-                .ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
                 .Angle = CInt(g_xmlLayout(strKey & ".Angle"))
                 .ElementBorder = CInt(g_xmlLayout(strKey & ".ElementBorder"))
                 If g_xmlLayout(strKey & ".ImageFile") <> "" Then
@@ -89,27 +85,15 @@ Module modElements
     Public Sub AddCam(ByVal strFace As String, ByVal strKey As String)
         If strKey = "" And gCam <> "" Then
             MsgBox("The layout has a camera element already.")
-            Exit Sub
+        Else
+            gCam = strFace & ".Came." & AddPlaceholder(strFace, strKey, New essiCam, "Camera", 7)
         End If
-        Dim ctrl As New essiCam
-        If strKey <> "" Then
-            With ctrl.uProperties
-                .Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-                .ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
-                .Angle = CInt(g_xmlLayout(strKey & ".Angle"))
-                .ElementBorder = CInt(g_xmlLayout(strKey & ".ElementBorder"))
-                .NamingLink = g_xmlLayout(strKey & ".NamingLink")
-            End With
-        End If
-        PlaceElement(strFace, strKey, ctrl, "Camera", 7)
-        gCam = strFace & ".Came." & ctrl.Name
     End Sub
 
     Public Sub AddRichText(ByVal strFace As String, ByVal strKey As String)
         Dim ctrl As New essiRTB
         If strKey <> "" Then
-            ctrl.uProperties.Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-            ctrl.uProperties.ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
+            LoadPlace(ctrl.uProperties, strKey)
             ctrl.Rtf = g_xmlLayout(strKey & ".ElementValue")
         End If
         PlaceElement(strFace, strKey, ctrl, "RichText", 8)
@@ -118,21 +102,26 @@ Module modElements
     Public Sub AddSig(ByVal strFace As String, ByVal strKey As String)
         If strKey = "" And gSig <> "" Then
             MsgBox("The layout has a signature element already.")
-            Exit Sub
+        Else
+            gSig = strFace & ".Sign." & AddPlaceholder(strFace, strKey, New essiSig, "Signature", 9)
         End If
-        Dim ctrl As New essiSig
+    End Sub
+
+    ''' <summary>
+    ''' What AddCam and AddSig share: reads and places the layer, and returns its name.
+    ''' </summary>
+    Private Function AddPlaceholder(ByVal strFace As String, ByVal strKey As String, ByVal ctrl As essiPlaceholder, ByVal strType As String, ByVal nImage As Integer) As String
         If strKey <> "" Then
+            LoadPlace(ctrl.uProperties, strKey)
             With ctrl.uProperties
-                .Location = PointFromString(g_xmlLayout(strKey & ".Location"))
-                .ElementSize = SizeFromString(g_xmlLayout(strKey & ".ElementSize"))
                 .Angle = CInt(g_xmlLayout(strKey & ".Angle"))
                 .ElementBorder = CInt(g_xmlLayout(strKey & ".ElementBorder"))
                 .NamingLink = g_xmlLayout(strKey & ".NamingLink")
             End With
         End If
-        PlaceElement(strFace, strKey, ctrl, "Signature", 9)
-        gSig = strFace & ".Sign." & ctrl.Name
-    End Sub
+        PlaceElement(strFace, strKey, ctrl, strType, nImage)
+        Return ctrl.Name
+    End Function
 
     ''' <summary>
     ''' Names the layer (its saved name, or the type and the face's next number), tags it
@@ -159,10 +148,11 @@ Module modElements
     End Sub
 
     ''' <summary>
-    ''' "W,H" as the Save… routines write ElementSize.
+    ''' Location ("X,Y") and ElementSize ("W,H") of a saved layer, as the Save… routines write them.
     ''' </summary>
-    Private Function SizeFromString(ByVal Input As String) As Size
-        Dim pt As Point = PointFromString(Input)
-        Return New Size(pt.X, pt.Y)
-    End Function
+    Private Sub LoadPlace(ByVal uProps As clsElementProperties, ByVal strKey As String)
+        Dim ptSize As Point = PointFromString(g_xmlLayout(strKey & ".ElementSize"))
+        uProps.Location = PointFromString(g_xmlLayout(strKey & ".Location"))
+        uProps.ElementSize = New Size(ptSize.X, ptSize.Y)
+    End Sub
 End Module
