@@ -165,6 +165,13 @@ Public Class ElementTests
         UI(Sub()
                SetProp(gFormFront.uProperties, "FaceOrientation", Orientation.Landscape)
                Assert.Equal(New Size(337, 213), gFormFront.Size)
+               ' A background image picked from a file (a rooted Unix path here).
+               Dim picked As String = IO.Path.Combine(data, "back.png")
+               Using bmp As New Bitmap(4, 3)
+                   bmp.Save(picked, Imaging.ImageFormat.Png)
+               End Using
+               SetProp(gFormFront.uProperties, "FaceImage", picked)
+               Assert.Equal(New Size(4, 3), gFormFront.BackgroundImage.Size)
                SetProp(MainForm.lProperties, "Back", True)
                Assert.True(gFormBack.Visible)
                Assert.Equal("Back", MainForm.tvProperty.Nodes(0).Nodes(1).Text)
@@ -185,6 +192,7 @@ Public Class ElementTests
                LoadLayout()
                Assert.Equal(printer, MainForm.lProperties.IDPrinter)
                Assert.Equal(Orientation.Landscape, gFormFront.uProperties.FaceOrientation)
+               Assert.Equal(New Size(4, 3), gFormFront.BackgroundImage.Size)
            End Sub)
     End Sub
 
