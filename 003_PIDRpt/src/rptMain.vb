@@ -131,8 +131,10 @@ Public Class rptMain
             If (action = -1 And flbFields.SelectedIndex > 0) Or (action = 1 And flbFields.SelectedIndex < flbFields.Items.Count - 1) Then
                 Dim selIndex As Int32 = flbFields.SelectedIndex
                 Dim item As String = CStr(flbFields.Items(selIndex))
+                Dim isChecked As Boolean = flbFields.GetItemChecked(selIndex)
                 flbFields.Items.RemoveAt(selIndex)
                 flbFields.Items.Insert(selIndex + action, item)
+                flbFields.SetItemChecked(selIndex + action, isChecked)
             End If
         End If
     End Sub
@@ -157,16 +159,16 @@ Public Class rptMain
 
         ' The filter is already reset here, so leaving the first row incomplete means the next
         ' Load Data shows all records.
-        If cboField1.Text = "" Or cboCondition1.Text = "" Or txtValue1.Text = "" Then Exit Sub
+        If cboField1.Text = "" Or cboCondition1.Text = "" Or (txtValue1.Text = "" And Not cboCondition1.Text.EndsWith("blank")) Then Exit Sub
 
         AddCondition(txtValue1, cboCondition1, cboField1.Text)
 
         ' An incomplete second or third row is skipped. Row 3 then joins row 1 directly.
-        If Not (cboField2.Text = "" Or cboCondition2.Text = "" Or txtValue2.Text = "") Then
+        If Not (cboField2.Text = "" Or cboCondition2.Text = "" Or (txtValue2.Text = "" And Not cboCondition2.Text.EndsWith("blank"))) Then
             AddCondition(txtValue2, cboCondition2, cboField2.Text)
         End If
 
-        If Not (cboField3.Text = "" Or cboCondition3.Text = "" Or txtValue3.Text = "") Then
+        If Not (cboField3.Text = "" Or cboCondition3.Text = "" Or (txtValue3.Text = "" And Not cboCondition3.Text.EndsWith("blank"))) Then
             AddCondition(txtValue3, cboCondition3, cboField3.Text)
         End If
 

@@ -139,9 +139,8 @@ Public Class ReportTests
             f.flbFields.SelectedIndex = 0
             press(Keys.Up)
             Assert.Equal({"CustomID", "PhotoLink", "SignatureLink", "Name", "Dept", "Hired", "Age"}, f.flbFields.Items.Cast(Of String)())
-            Check(f, "Age", "Name", "Hired")
             f.btnGetData.PerformClick()
-            Assert.Equal({"Name", "Hired", "Age"}, Grid(f).Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.HeaderText))
+            Assert.Equal({"Name", "Dept", "Hired", "Age"}, Grid(f).Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.HeaderText))
         End Using
     End Sub
 
@@ -156,7 +155,7 @@ Public Class ReportTests
             f.btnDoFilter.PerformClick()
             Assert.Equal("Ann Lee", Shown(f))
             SetRow(f, 2, "Hired", "Less than", "2020-01-01", useAnd:=False)
-            SetRow(f, 3, "Dept", "Is blank", "-")
+            SetRow(f, 3, "Dept", "Is blank", "")
             f.btnDoFilter.PerformClick()
             ' No grouping: Name LIKE OR (Hired < AND Dept Is Null).
             Assert.Equal(" WHERE [Name] LIKE ? OR [Hired] < ? AND [Dept] Is Null", Field(f, "m_strFilter"))
@@ -179,8 +178,8 @@ Public Class ReportTests
     <InlineData("Does not contain", "o", "NOT LIKE ?", "%o%", "Ann Lee,Carl Dunn")>
     <InlineData("Begins with", "jo", "LIKE ?", "jo%", "Joanna Park")>
     <InlineData("Ends with", "e", "LIKE ?", "%e", "Ann Lee,Bob Stone")>
-    <InlineData("Is blank", "x", "Is Null", Nothing, "Bob Stone")>
-    <InlineData("Is not blank", "x", "Is not Null", Nothing, "Ann Lee,Joanna Park,Carl Dunn")>
+    <InlineData("Is blank", "", "Is Null", Nothing, "Bob Stone")>
+    <InlineData("Is not blank", "", "Is not Null", Nothing, "Ann Lee,Joanna Park,Carl Dunn")>
     Public Sub EachConditionHasItsSqlAndParameter(condition As String, value As String, sql As String, param As String, rows As String)
         Using f = Start()
             f.btnGetData.PerformClick()
