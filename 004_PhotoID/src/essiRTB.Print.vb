@@ -19,12 +19,14 @@ Partial Class essiRTB
 
     ''' <summary>
     ''' Mono's RichTextBox drops the fonts and colours of rich text set before its handle exists
-    ''' (a layer loaded or rendered before it is on the face); they are set again here.
+    ''' (a layer loaded or rendered before it is on the face); they are set again here, which
+    ''' scrolls the box to its end, past the text, so it is brought back to its start.
     ''' </summary>
     Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
         Dim strRtf As String = Me.Rtf
         MyBase.OnHandleCreated(e)
         Me.Rtf = strRtf
+        Me.Select(0, 0)
     End Sub
 
 End Class

@@ -61,6 +61,9 @@ Module modPrint
                                 Handles PrintDoc1.PrintPage
         Dim frmLayout As Form
         If m_strFace = "Back" Then frmLayout = gRenderBack Else frmLayout = gRenderFront
+        ' Mono draws images and text on the page a point a unit, but rectangles and the clip of a
+        ' text's layout rectangle 1/100 inch a unit; in points they all agree.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point
 
         If Not frmLayout.BackgroundImage Is Nothing Then
             Dim rectDst As New RectangleF(0, 0, _

@@ -123,6 +123,19 @@ Public Class PrintTests
     <Fact>
     Public Sub PrintButtonPrintsFrontAndBackWithTheRecord()
         IssueCard()
+        ' Saved and reopened, with a short text in a box just large enough for it on screen.
+        Dim box As Rectangle
+        UI(Sub()
+               MainForm.WeltevelMenu1.chkMain.Checked = False
+               Dim dept As Object = AddOn(gFormFront, "Text", 10, 230)
+               dept.uProperties.Text = "Dept: HR"
+               dept.uProperties.ElementSize = dept.PreferredSize
+               box = dept.Bounds
+               MainForm.WeltevelMenu1.btnSave.PerformClick()
+               gLayout2Open = "Card1"
+               LoadLayout()
+               MainForm.WeltevelMenu1.chkMain.Checked = True
+           End Sub)
         Dim pdfs As String() = Printed(1, Sub()
                                               Pick(1)
                                               MainForm.WeltevelMenu1.btnPrint.PerformClick()
@@ -131,6 +144,7 @@ Public Class PrintTests
         Assert.Equal(2, Pages(pdfs(0)))
         Dim front As String = PageText(pdfs(0), 1)
         Assert.Contains("Name BOB", front)
+        Assert.Contains("Dept: HR", front)
         Assert.DoesNotContain("Back", front)
         Assert.Contains("Back Rome", PageText(pdfs(0), 2))
         ' Rotated text, barcode, rich text, shape and image are drawn as pictures, in place.
@@ -139,6 +153,9 @@ Public Class PrintTests
         Assert.True(Inked(page, 10, 50, 150, 50), "barcode")
         Assert.True(Inked(page, 10, 150, 100, 40), "rich text")
         Assert.True(Inked(page, 118, 125, 5, 20), "shape")
+        ' The text in its box, none beside or below it.
+        Assert.True(Inked(page, box.X, box.Y, box.Width, box.Height), "short text")
+        Assert.False(Inked(page, box.Right, box.Y, 30, box.Height) Or Inked(page, box.X, box.Bottom, box.Width + 30, 30), "text out of its box")
         Assert.Equal(Color.Red.ToArgb(), page.GetPixel(230, 180).ToArgb())
         Assert.DoesNotContain(Messages, Function(m) m.Contains("Print"))
     End Sub
