@@ -228,11 +228,15 @@ Public Class frmMain
             ' DateTime columns are never filtered. They are also left out of cboFilterField when
             ' data loads.
             If sType <> "System.DateTime" Then
+                ' Under Mono a view that the filter leaves empty, with the new-row line on, adds
+                ' rows without end: the line is off while the filter is set (also below).
+                gridDB1.AllowUserToAddRows = False
                 If lProperties.DBMode = "Custom" Then
                     dsICustom.Tables(0).DefaultView.RowFilter = sFilter
                 ElseIf lProperties.DBMode = "ODBC" Then
                     bsODBC.Filter = sFilter
                 End If
+                gridDB1.AllowUserToAddRows = True
             End If
             doRecordCount()
         Catch ex As Exception
@@ -305,7 +309,7 @@ Public Class frmMain
     Public Sub EnableControls(ByVal bMode As Boolean)
         pnlDB.Enabled = bMode
         WeltevelMenu1.Enabled = bMode
-        gRenderFront.Enabled = bMode
+        If Not gRenderFront Is Nothing Then gRenderFront.Enabled = bMode
         If Not gRenderBack Is Nothing Then gRenderBack.Enabled = bMode
     End Sub
 
@@ -320,11 +324,13 @@ Public Class frmMain
 
     Public Sub doDataFilter(sFilter As String)
         Try
+            gridDB1.AllowUserToAddRows = False
             If lProperties.DBMode = "Custom" Then
                 dsICustom.Tables(0).DefaultView.RowFilter = sFilter
             ElseIf lProperties.DBMode = "ODBC" Then
                 bsODBC.Filter = sFilter
             End If
+            gridDB1.AllowUserToAddRows = True
             doRecordCount()
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -402,11 +408,13 @@ Public Class frmMain
     End Sub
 
     Private Sub ClearFilters()
+        gridDB1.AllowUserToAddRows = False
         If lProperties.DBMode = "Custom" Then
             dsICustom.Tables(0).DefaultView.RowFilter = ""
         ElseIf lProperties.DBMode = "ODBC" Then
             bsODBC.Filter = ""
         End If
+        gridDB1.AllowUserToAddRows = True
     End Sub
 
 #Region "DBGrid Update"

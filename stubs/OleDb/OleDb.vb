@@ -246,6 +246,11 @@ Namespace Global.System.Data.OleDb
                 End Function)
             m_command.CommandText = Text.RegularExpressions.Regex.Replace(sql, "@@IDENTITY", "last_insert_rowid()", Text.RegularExpressions.RegexOptions.IgnoreCase)
             m_command.Connection = m_connection.Sqlite
+            ' A SQLite parameter keeps the type of the first value it was given, and the command
+            ' builder hands the same parameters other columns' values: each run types its own.
+            For Each parameter As Mono.Data.Sqlite.SqliteParameter In m_command.Parameters
+                parameter.ResetDbType()
+            Next
             Return m_command
         End Function
 

@@ -145,6 +145,33 @@ Public Class CaptureTests
         Assert.Equal("Ann.jpg", RecordValue("PhotoLink"))
     End Sub
 
+    ' A record saved before with two fields at once (as the grid commits a row): the links of the
+    ' photo and the signature accepted next still reach the database.
+    <Fact>
+    Public Sub LinksReachTheDatabaseForARecordSavedBefore()
+        IssueCard()
+        Dim strScene As String = Quarters(400, 300, "scene.jpg")
+        UI(Sub()
+               Dim rec As DataRowView = MainForm.gridDB1.Rows(0).DataBoundItem
+               rec.BeginEdit()
+               rec("Dept") = "IT"
+               rec("PhotoLink") = "old.jpg"
+               rec.EndEdit()
+               MainForm.UpdateDBGrid()
+               ClickLayer("Camera1")
+               Pic().cboDevices.SelectedItem = "From file..."
+               OnDialog(OpenFile(strScene))
+               Pic().btnPreview.PerformClick()
+               Pic().btnAccept.PerformClick()
+               OnDialog(Sub(f)
+                            Draw(CType(f, frmSig).SigPlusNET1, New Point(20, 100), New Point(200, 110))
+                            CType(f, frmSig).btnAccept.PerformClick()
+                        End Sub)
+               ClickLayer("Signature2")
+           End Sub)
+        Assert.Equal({"Ann.jpg", "Ann.gif"}, {RecordValue("PhotoLink"), RecordValue("SignatureLink")})
+    End Sub
+
     <Fact>
     Public Sub SecondAcceptOnTheSameNameAsksBeforeReplacing()
         IssueCard()

@@ -181,6 +181,44 @@ Public Class DataTests
         End Using
     End Sub
 
+    ' A quick filter or a Filter-dialog condition that matches nothing, then one that matches, then
+    ' none: the grid shows each, and the database gains no row (Custom, then ODBC).
+    <Fact>
+    Public Sub NoMatchFilterThenMatchThenClear_AddsNoRecord()
+        Using cn As New OdbcConnection("Dsn=PhotoID")
+            cn.Open()
+            Call New OdbcCommand("DROP TABLE IF EXISTS people; CREATE TABLE people (id serial PRIMARY KEY, name varchar(50), photo varchar(255), signature varchar(255)); INSERT INTO people (name) VALUES ('Ann Lee'), ('Bob Stone'), ('Joanna')", cn).ExecuteNonQuery()
+        End Using
+        Dim strCsv As String = Csv("name", "Ann Lee", "Bob Stone", "Joanna")
+        For Each mode As String In {"Custom", "ODBC"}
+            Start()
+            NewLayout("Card1")
+            UI(Sub()
+                   If mode = "Custom" Then
+                       DataPane.rbtnCustom.Checked = True
+                       ImportTextFileEX(strCsv, "tblESSI")
+                   Else
+                       DataPane.rbtnExternal.Checked = True
+                       DataPane.cboDSN.SelectedItem = DataPane.cboDSN.Items.Cast(Of DSNItem).First(Function(i) i.DisplayName = "PhotoID")
+                       DataPane.cboTable.SelectedItem = "public.people"
+                   End If
+                   MainForm.WeltevelMenu1.chkMain.Checked = True
+                   For Each strFilter As String In {"Nobody", "Ann", "", "[name] = 'Nobody'", "Ann", ""}
+                       If strFilter.StartsWith("[") Then MainForm.doDataFilter(strFilter) Else Filter("name", strFilter)
+                       Application.DoEvents()
+                       Dim names = MainForm.gridDB1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells("name").Value)
+                       Assert.Equal(If(strFilter = "Ann", {"Ann Lee", "Joanna"}, If(strFilter = "", {"Ann Lee", "Bob Stone", "Joanna"}, {})), names)
+                   Next
+                   MainForm.WeltevelMenu1.chkMain.Checked = False
+               End Sub)
+        Next
+        Assert.Equal(3, CustomRows("SELECT * FROM tblESSI").Rows.Count)
+        Using cn As New OdbcConnection("Dsn=PhotoID")
+            cn.Open()
+            Assert.Equal(3L, New OdbcCommand("SELECT count(*) FROM people", cn).ExecuteScalar())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UserWhoseRoleIsNot1StaysInIssueMode()
         Dim data As String = Start()

@@ -37,6 +37,9 @@ Public Class StartTests
                Assert.Equal(DockStyle.Right, DataPane.Dock)
                Assert.Equal(Path.Combine(data, "Layouts") & "\", MainForm.tssWorkspace.Text)
                Assert.True(MainForm.tssWorkspace.Visible)
+               ' A click on the main window before a layout is open leaves it open.
+               GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(MainForm, {EventArgs.Empty})
+               Assert.True(MainForm.Visible)
            End Sub)
         Assert.True(Directory.Exists(Layouts(data)))
     End Sub
