@@ -98,7 +98,7 @@ Public Class clsTextProperties
         MyBase.New("Text", New Size(120, 24))
     End Sub
 
-    <Category("Text"), Description("Text shown; field tags such as [Custom.Name] are filled in when the card is issued.")> _
+    <Category("Caption"), Description("Text shown; field tags such as [Custom.Name] are filled in when the card is issued.")> _
     Public Property Text() As String
         Get
             Return _Text
@@ -128,7 +128,7 @@ Public Class clsTextProperties
         End Set
     End Property
 
-    <Category("Text"), Description("Font of the text.")> _
+    <Category("Caption"), Description("Font of the text.")> _
     Public Property ElementFont() As Font
         Get
             Return _ElementFont
@@ -138,7 +138,7 @@ Public Class clsTextProperties
         End Set
     End Property
 
-    <Category("Text"), Description("Colour of the text.")> _
+    <Category("Caption"), Description("Colour of the text.")> _
     Public Property FontColor() As Color
         Get
             Return _FontColor
@@ -148,7 +148,7 @@ Public Class clsTextProperties
         End Set
     End Property
 
-    <Category("Text"), Description("Alignment of the text.")> _
+    <Category("Caption"), Description("Alignment of the text.")> _
     Public Property TextAlign() As essiText.idTextAlignment
         Get
             Return _TextAlign
@@ -158,7 +158,7 @@ Public Class clsTextProperties
         End Set
     End Property
 
-    <Category("Text"), Description("Rotation in degrees.")> _
+    <Category("Caption"), Description("Rotation in degrees.")> _
     Public Property Angle() As Integer
         Get
             Return _Angle
@@ -168,7 +168,7 @@ Public Class clsTextProperties
         End Set
     End Property
 
-    <Category("Text"), Description("Show the text in capitals.")> _
+    <Category("Caption"), Description("Show the text in capitals.")> _
     Public Property TextAllCaps() As Boolean
         Get
             Return _TextAllCaps

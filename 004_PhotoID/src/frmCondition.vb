@@ -95,7 +95,14 @@ Public Class frmCondition
             objElement.uProperties.ElementSize = uImag.uProperties.ElementSize
             objElement.uProperties.Angle = uImag.uProperties.Angle
             objElement.uProperties.ElementBorder = uImag.uProperties.ElementBorder
-        ElseIf sType = "Came" Then
+        ElseIf sType = "Came" Or sType = "Sign" Then
+            If sType = "Came" Then objElement = New essiCam Else objElement = New essiSig
+            Dim uFace As essiPlaceholder = frm.Controls.Item(aResults(2))
+            objElement.uProperties.Location = uFace.uProperties.Location
+            objElement.uProperties.ElementSize = uFace.uProperties.ElementSize
+            objElement.uProperties.Angle = uFace.uProperties.Angle
+            objElement.uProperties.ElementBorder = uFace.uProperties.ElementBorder
+            objElement.uProperties.NamingLink = uFace.uProperties.NamingLink
         ElseIf sType = "Rich" Then
             objElement = New essiRTB
             Dim uRTB As essiRTB = frm.Controls.Item(aResults(2))

@@ -42,8 +42,8 @@ Public Class frmDB
     Private Sub btnDeleteField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteField.Click
         If lvFields.SelectedItems.Count = 0 Then Exit Sub
         Dim sField As String = lvFields.SelectedItems(0).Text
-        ' CustomID keys the records; the link fields are where photos and signatures are kept.
-        If gReservedFields.Contains("[Custom." & sField & "]") Or sField = "PhotoLink" Or sField = "SignatureLink" Then Exit Sub
+        ' CustomID keys the records.
+        If gReservedFields.Contains("[Custom." & sField & "]") Then Exit Sub
         If DeleteCustomField(sField) Then CustomFieldsChanged()
     End Sub
 

@@ -398,8 +398,8 @@ Public Class frmLayout
         End If
     End Sub
     ''' <summary>
-    ''' BitBlt copies the pixels the window currently shows on screen, so the form must be visible
-    ''' and not overlapped when this runs.
+    ''' Saves a picture of the face and its elements, drawn into a bitmap of the form's client
+    ''' area (the layout's preview).
     ''' </summary>
     Public Sub GetFormImage(strSavePath As String)
         Dim g As Graphics = Me.CreateGraphics

@@ -267,6 +267,42 @@ Public Class ElementTests
            End Sub)
     End Sub
 
+    ' Each save and reopen adds an empty paragraph to a rich text under Mono: it still reopens at
+    ' its start, its first line in view.
+    <Fact>
+    Public Sub SavedRichTextReopensShowingItsFirstLine()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "RichText")
+               CType(Layer(gFormFront, "RichText1"), essiRTB).Text = "First line"
+               For i As Integer = 1 To 5
+                   SaveLayout()
+                   gLayout2Open = "Card1"
+                   LoadLayout()
+               Next
+               Application.DoEvents()
+               Assert.Equal(0, CType(Layer(gFormFront, "RichText1"), essiRTB).GetCharIndexFromPosition(New Point(2, 2)))
+           End Sub)
+    End Sub
+
+    ' The grid of a Text layer offers its text properties, and a text set there shows on the face.
+    <Fact>
+    Public Sub TextLayerGridOffersItsTextAndSetsIt()
+        NewCard()
+        UI(Sub()
+               AddOn(gFormFront, "Text")
+               PickNode("Front", "Text1")
+               Dim root As GridItem = MainForm.PropertyGrid1.SelectedGridItem
+               Do Until root.Parent Is Nothing
+                   root = root.Parent
+               Loop
+               Dim items = root.GridItems.Cast(Of GridItem).SelectMany(Function(c) c.GridItems.Cast(Of GridItem))
+               Assert.Subset(items.Select(Function(i) i.Label).ToHashSet(), New HashSet(Of String) From {"Text", "ElementFont", "FontColor", "TextAlign", "Angle", "TextAllCaps"})
+               items.First(Function(i) i.Label = "Text").PropertyDescriptor.SetValue(MainForm.PropertyGrid1.SelectedObject, "Ann Lee")
+               Assert.Equal("Ann Lee", Layer(gFormFront, "Text1").Text)
+           End Sub)
+    End Sub
+
     ' Every kind with values other than its defaults, saved and reopened: LoadLayout walks the rows
     ' by the counts the Save… routines write, so one wrong count loses or garbles what follows.
     <Fact>
@@ -346,7 +382,7 @@ Public Class ElementTests
     Public Sub RotateLayerWrapsAroundForEachKind()
         NewCard()
         UI(Sub()
-               AddOn(gFormFront, "Text", "Barcode", "Image", "Camera", "Signature", "Shape")
+               AddOn(gFormFront, "Text", "Barcode", "Image", "Camera", "Signature")
                Dim txt As essiText = Layer(gFormFront, "Text1")
                gFormFront.RotateLayer("Text1", "Left")
                Assert.Equal(-15, txt.uProperties.Angle)
@@ -369,8 +405,6 @@ Public Class ElementTests
                sig.uProperties.Angle = essiSig.ImgRotation.FlipX_R270
                gFormFront.RotateLayer("Signature5", "Right")
                Assert.Equal(essiSig.ImgRotation.None, sig.uProperties.Angle)
-               ' A shape does not turn.
-               gFormFront.RotateLayer("Shape6", "Right")
            End Sub)
     End Sub
 

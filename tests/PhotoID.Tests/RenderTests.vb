@@ -208,6 +208,27 @@ Public Class RenderTests
     End Sub
 
     <Fact>
+    Public Sub RuleOnACameraLayerIsSavedAndChangesThePhotoOfTheMatchingRecordOnly()
+        NewCard("Custom", "name,dept", "Ann,HR", "Bob,IT")
+        UI(Sub()
+               AddLayer(gFormFront, "Camera")
+               OnDialog(Sub(f)
+                            WriteRule(CType(f, frmCondition), "dept", "=", "HR", "ElementSize", New Size(60, 70))
+                            Press("Save Condition")(f)
+                        End Sub)
+               MainForm.WeltevelMenu1.btnCondition.PerformClick()
+               MainForm.WeltevelMenu1.btnSave.PerformClick()
+               gConditions = ""
+               LoadLayout()
+               MainForm.WeltevelMenu1.chkMain.Checked = True
+               DoubleClickRow(0)
+               Assert.Equal(New Size(60, 70), gRenderFront.Controls("Camera1").Size)
+               DoubleClickRow(1)
+               Assert.Equal(New Size(90, 110), gRenderFront.Controls("Camera1").Size)
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PhotoAndSignatureComeFromTheRecordsLinks_AClickTakesThemForTheRecord()
         NewCard("Custom", "name,dept", "Ann,HR", "Bob,IT")
         Dim sigLink As String = Nothing
