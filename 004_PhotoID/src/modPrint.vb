@@ -62,8 +62,13 @@ Module modPrint
         Dim frmLayout As Form
         If m_strFace = "Back" Then frmLayout = gRenderBack Else frmLayout = gRenderFront
         ' Mono draws images and text on the page a point a unit, but rectangles and the clip of a
-        ' text's layout rectangle 1/100 inch a unit; in points they all agree.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.PageUnit = GraphicsUnit.Point
+        ' text's layout rectangle 1/100 inch a unit; in points they all agree, and the scale of 0.72
+        ' makes a unit 1/100 inch again. The transform is set, not multiplied, as Mono keeps it
+        ' from one page to the next.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        End If
 
         If Not frmLayout.BackgroundImage Is Nothing Then
             Dim rectDst As New RectangleF(0, 0, _

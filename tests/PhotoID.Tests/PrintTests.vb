@@ -105,11 +105,18 @@ Public Class PrintTests
         Return CInt(Run("pdfinfo", """" & pdf & """").Split({vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Pages:")).Substring(6))
     End Function
 
-    ' Page 1 as a picture at 72 dpi, where the PDF queue puts a unit of the face on a pixel.
-    Private Shared Function PagePicture(ByVal pdf As String) As Bitmap
+    ' A page as a picture at 100 dpi, where a unit of the face (1/100 inch) is a pixel.
+    Private Shared Function PagePicture(ByVal pdf As String, Optional ByVal page As Integer = 1) As Bitmap
         Dim png As String = Path.Combine(NewFolder(), "page")
-        Run("pdftoppm", String.Format("-r 72 -f 1 -l 1 -singlefile -png ""{0}"" ""{1}""", pdf, png))
+        Run("pdftoppm", String.Format("-r 100 -f {2} -l {2} -singlefile -png ""{0}"" ""{1}""", pdf, png, page))
         Return New Bitmap(png & ".png")
+    End Function
+
+    ' The size of the face on a page: how far its pale yellow background reaches.
+    Private Shared Function FaceSize(ByVal page As Bitmap) As Size
+        Dim pale As List(Of Point) = (From i In Enumerable.Range(0, page.Width) From j In Enumerable.Range(0, page.Height)
+                                      Where page.GetPixel(i, j).ToArgb() = Color.LightYellow.ToArgb() Select New Point(i, j)).ToList()
+        Return New Size(pale.Max(Function(p) p.X) - pale.Min(Function(p) p.X) + 1, pale.Max(Function(p) p.Y) - pale.Min(Function(p) p.Y) + 1)
     End Function
 
     Private Shared Function Inked(ByVal page As Bitmap, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer) As Boolean
@@ -123,10 +130,18 @@ Public Class PrintTests
     <Fact>
     Public Sub PrintButtonPrintsFrontAndBackWithTheRecord()
         IssueCard()
-        ' Saved and reopened, with a short text in a box just large enough for it on screen.
+        ' Saved and reopened, with a short text in a box just large enough for it on screen, and
+        ' a pale background picture on each face.
+        Dim pale As String = Path.Combine(NewFolder(), "pale.png")
+        Using bmp As New Bitmap(4, 4)
+            Graphics.FromImage(bmp).Clear(Color.LightYellow)
+            bmp.Save(pale, Imaging.ImageFormat.Png)
+        End Using
         Dim box As Rectangle
         UI(Sub()
                MainForm.WeltevelMenu1.chkMain.Checked = False
+               SetProp(gFormFront.uProperties, "FaceImage", pale)
+               SetProp(gFormBack.uProperties, "FaceImage", pale)
                Dim dept As Object = AddOn(gFormFront, "Text", 10, 230)
                dept.uProperties.Text = "Dept: HR"
                dept.uProperties.ElementSize = dept.PreferredSize
@@ -157,6 +172,12 @@ Public Class PrintTests
         Assert.True(Inked(page, box.X, box.Y, box.Width, box.Height), "short text")
         Assert.False(Inked(page, box.Right, box.Y, 30, box.Height) Or Inked(page, box.X, box.Bottom, box.Width + 30, 30), "text out of its box")
         Assert.Equal(Color.Red.ToArgb(), page.GetPixel(230, 180).ToArgb())
+        ' Each face prints at its true size, 213 x 337 units of 1/100 inch (the CR80 card).
+        For Each p As Integer In {1, 2}
+            Dim size As Size = FaceSize(PagePicture(pdfs(0), p))
+            Assert.InRange(size.Width, 207, 219)
+            Assert.InRange(size.Height, 327, 347)
+        Next
         Assert.DoesNotContain(Messages, Function(m) m.Contains("Print"))
     End Sub
 
