@@ -350,7 +350,8 @@ Public Class frmLayout
         ' update essiRTB based on text in dialog
         Dim frmTE As New frmTextEdit
         ' The dialog edits a copy; the layer changes only when the dialog reports a positive
-        ' response.
+        ' response. Its handle is made first: Mono's RichTextBox drops fonts and colours set before.
+        Dim h As IntPtr = frmTE.RichTextBox1.Handle
         frmTE.RichTextBox1.Rtf = ctlRTB.Rtf
 
         frmTE.ShowDialog()

@@ -200,7 +200,12 @@ Public Class frmRender
             Do While iPos >= 0
                 Dim sValue As String = FieldValue(sTag, found)
                 rtb.Select(iPos, sTag.Length)
+                ' The value keeps the tag's format (Mono gives it that of the text before).
+                Dim fnt As Font = rtb.SelectionFont, clr As Color = rtb.SelectionColor
                 rtb.SelectedText = sValue
+                rtb.Select(iPos, sValue.Length)
+                rtb.SelectionFont = fnt
+                rtb.SelectionColor = clr
                 iPos = rtb.Find(sTag, iPos + sValue.Length, RichTextBoxFinds.MatchCase)
             Loop
         Next

@@ -300,6 +300,14 @@ Public Class frmTextEdit
         RichTextBox1.Focus()
     End Sub
 
+    Private Sub C_Color_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles C_Color.Click
+        ColorDialog1.Color = RichTextBox1.SelectionColor
+        If ColorDialog1.ShowDialog = DialogResult.OK Then
+            RichTextBox1.SelectionColor = ColorDialog1.Color
+        End If
+        RichTextBox1.Focus()
+    End Sub
+
     'OTHER FUNCTIONS----------------------------------------------------------------
     'Verifies if obj is a font
     Private Function isFont(ByVal obj As String) As Boolean

@@ -224,6 +224,26 @@ Public Class ElementTests
                Assert.Equal(HorizontalAlignment.Center, align)
                rtb.Select(0, rtb.TextLength)
                Assert.Equal(FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline, rtb.SelectionFont.Style)
+               ' Opened again, the dialog shows the formats; Text Color colours the selection.
+               Dim bold As Boolean
+               OnDialog(Sub(f)
+                            Dim te As frmTextEdit = f
+                            te.RichTextBox1.Select(0, 2)
+                            bold = te.RichTextBox1.SelectionFont.Bold
+                            OnDialog(Sub(c)
+                                         te.ColorDialog1.Color = Color.Red
+                                         Press("OK")(c)
+                                     End Sub)
+                            f.BeginInvoke(Sub()
+                                              te.C_Color.PerformClick()
+                                              te.Button1.PerformClick()
+                                          End Sub)
+                        End Sub)
+               gFormFront.tsmiTextEdit.PerformClick()
+               Assert.True(bold)
+               rtb.Select(0, 2)
+               Assert.Equal(Color.Red.ToArgb, rtb.SelectionColor.ToArgb)
+               Assert.True(rtb.SelectionFont.Bold)
 
                Dim strFile As String = Picture(data, Color.Green)
                PickNode("Front", "Image3")

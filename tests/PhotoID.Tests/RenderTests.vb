@@ -268,11 +268,22 @@ Public Class RenderTests
         NewCard("Custom", "name,dept", "Ann,HR")
         UI(Sub()
                AddLayer(gFormFront, "Text").uProperties.Text = "[Custom.name] [D.public.t.name] [Custom.age]"
-               AddLayer(gFormFront, "RichText").Text = "Dear [Custom.name] of [Custom.dept]"
+               Dim rich As essiRTB = AddLayer(gFormFront, "RichText")
+               rich.Text = "Dear [Custom.name] of [Custom.dept]"
+               rich.Select(5, 13)
+               rich.SelectionFont = New Font(rich.Font, FontStyle.Bold)
+               rich.SelectionColor = Color.Blue
                MainForm.WeltevelMenu1.chkMain.Checked = True
                DoubleClickRow(0)
                Assert.Equal("Ann [D.public.t.name] [Custom.age]", gRenderFront.Controls("Text1").Text)
-               Assert.Equal("Dear Ann of HR", gRenderFront.Controls("RichText2").Text.TrimEnd())
+               rich = gRenderFront.Controls("RichText2")
+               Assert.Equal("Dear Ann of HR", rich.Text.TrimEnd())
+               ' The value has the tag's style and colour; the text around it keeps its own.
+               For Each part In {({0, 4, 0}), ({5, 3, 1}), ({8, 4, 0})}
+                   rich.Select(part(0), part(1))
+                   Assert.Equal(part(2) = 1, rich.SelectionFont.Bold)
+                   Assert.Equal(part(2) = 1, rich.SelectionColor.ToArgb = Color.Blue.ToArgb)
+               Next
                MainForm.lProperties.DBMode = "ODBC"
                DSNConfiguration = New DSNConfig("D|public.t||")
                gRenderFront.RenderDB()
