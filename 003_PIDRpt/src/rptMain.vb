@@ -72,14 +72,16 @@ Public Class rptMain
     Private Sub LoadRptData()
         Dim oleDbConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gCustomDB & ";")
         Try
-            m_dataSet = New DataSet()
+            ' A failed Fill keeps the last loaded data set, whose column types AddCondition reads.
+            Dim dataSet As New DataSet()
             Dim adapter As New OleDbDataAdapter("Select * from tblESSI" & m_strFilter, oleDbConnection)
             For Each filterParam As Object In m_filterParams
                 ' OLE DB parameters bind by position, not by name. This order must match the order
                 ' of the ? marks in m_strFilter.
                 adapter.SelectCommand.Parameters.AddWithValue("?", filterParam)
             Next
-            adapter.Fill(m_dataSet, "ESSI")
+            adapter.Fill(dataSet, "ESSI")
+            m_dataSet = dataSet
 
             m_selectedFields = New List(Of String)
             ' CheckedItems follows the list's current order, so the report columns follow the
@@ -226,8 +228,8 @@ Public Class rptMain
         End Select
 
         ' The column type comes from the last loaded data set. It decides whether the typed text
-        ' is sent as a date, a number or a string.
-        Select Case m_dataSet.Tables(0).Columns(strFieldName).DataType.FullName
+        ' is sent as a date, a number or a string; a typed name that is no column leaves it as typed.
+        Select Case m_dataSet.Tables(0).Columns(strFieldName)?.DataType.FullName
             Case "System.DateTime"
                 If TypeOf paramValue Is String AndAlso IsDate(paramValue) Then paramValue = CDate(paramValue)
 

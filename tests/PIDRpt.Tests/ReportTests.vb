@@ -166,6 +166,14 @@ Public Class ReportTests
             f.btnGetData.PerformClick()
             Assert.Equal(4, Grid(f).Rows.Count)
             Assert.Empty(m_messages)
+            ' A filter whose load fails (the database is away) leaves the next filter working.
+            SetRow(f, 1, "Name", "Contains", "ann")
+            File.Move(m_ws & "Staff_images/Staff", m_ws & "Staff")
+            f.btnDoFilter.PerformClick()
+            Assert.Equal({"Error"}, m_messages)
+            File.Move(m_ws & "Staff", m_ws & "Staff_images/Staff")
+            f.btnDoFilter.PerformClick()
+            Assert.Equal("Ann Lee,Bob Stone,Joanna Park", Shown(f))
         End Using
     End Sub
 
@@ -210,6 +218,10 @@ Public Class ReportTests
             SetRow(f, 2, "Hired", "Equals", "soon")
             f.btnDoFilter.PerformClick()
             Assert.Equal({"many", "soon", "42"}, DirectCast(Field(f, "m_filterParams"), List(Of Object)).ToArray())
+            ' A field name typed that is no column: the load says so.
+            SetRow(f, 1, "Nme", "Equals", "x")
+            f.btnDoFilter.PerformClick()
+            Assert.Equal({"Error"}, m_messages)
         End Using
     End Sub
 
