@@ -67,6 +67,7 @@ Partial Class frmCondition
         '
         Me.btnClose.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.btnClose.BackColor = System.Drawing.Color.LightBlue
+        Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnClose.Location = New System.Drawing.Point(5, 3)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(95, 23)
@@ -78,7 +79,6 @@ Partial Class frmCondition
         '
         Me.btnSave.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.btnSave.BackColor = System.Drawing.Color.LightGreen
-        Me.btnSave.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnSave.Location = New System.Drawing.Point(110, 3)
         Me.btnSave.Name = "btnSave"
         Me.btnSave.Size = New System.Drawing.Size(95, 23)
@@ -270,11 +270,11 @@ Partial Class frmCondition
         '
         'frmCondition
         '
-        Me.AcceptButton = Me.btnClose
+        Me.AcceptButton = Me.btnSave
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = System.Drawing.Color.Silver
-        Me.CancelButton = Me.btnSave
+        Me.CancelButton = Me.btnClose
         Me.ClientSize = New System.Drawing.Size(440, 491)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.TableLayoutPanel1)

@@ -11,7 +11,7 @@ Public Class frmCondition
     End Sub
 
     ''' <summary>
-    ''' This button is also the form's CancelButton, so pressing Esc saves the rules; Enter goes to
+    ''' This button is also the form's AcceptButton, so pressing Enter saves the rules; Esc goes to
     ''' btnClose, which closes without saving.
     ''' </summary>
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click

@@ -34,11 +34,12 @@ Public Class frmFilterData
         If cboCondition1.Text = "Is blank" Then
             txtValue1.Enabled = False
             ' Blank matches both NULL and an empty string. No value is needed, so the filter is
-            ' added at once and the value box is disabled.
-            AddFilters(rbAnd1.Checked, "[" & GroupBox1.Text & "] IS NULL OR [" & GroupBox1.Text & "] = ''")
+            ' added at once, in parentheses so an AND before it holds, and the value box is disabled.
+            ' Not blank compares the value as text, so a number column filters too.
+            AddFilters(rbAnd1.Checked, "([" & GroupBox1.Text & "] IS NULL OR [" & GroupBox1.Text & "] = '')")
         ElseIf cboCondition1.Text = "Is not blank" Then
             txtValue1.Enabled = False
-            AddFilters(rbAnd1.Checked, "[" & GroupBox1.Text & "] IS NOT NULL OR [" & GroupBox1.Text & "] > ''")
+            AddFilters(rbAnd1.Checked, "([" & GroupBox1.Text & "] IS NOT NULL AND Convert([" & GroupBox1.Text & "], 'System.String') > '')")
         Else
             txtValue1.Enabled = True
         End If
@@ -48,10 +49,10 @@ Public Class frmFilterData
         If GroupBox1.Text = "" Then Exit Sub
         If cboCondition2.Text = "Is blank" Then
             txtValue2.Enabled = False
-            AddFilters(rbAnd2.Checked, "[" & GroupBox1.Text & "] IS NULL OR [" & GroupBox1.Text & "] = ''")
+            AddFilters(rbAnd2.Checked, "([" & GroupBox1.Text & "] IS NULL OR [" & GroupBox1.Text & "] = '')")
         ElseIf cboCondition2.Text = "Is not blank" Then
             txtValue2.Enabled = False
-            AddFilters(rbAnd2.Checked, "[" & GroupBox1.Text & "] IS NOT NULL OR [" & GroupBox1.Text & "] > ''")
+            AddFilters(rbAnd2.Checked, "([" & GroupBox1.Text & "] IS NOT NULL AND Convert([" & GroupBox1.Text & "], 'System.String') > '')")
         Else
             txtValue2.Enabled = True
         End If
@@ -61,10 +62,10 @@ Public Class frmFilterData
         If GroupBox1.Text = "" Then Exit Sub
         If cboCondition3.Text = "Is blank" Then
             txtValue3.Enabled = False
-            AddFilters(rbAnd3.Checked, "[" & GroupBox1.Text & "] IS NULL OR [" & GroupBox1.Text & "] = ''")
+            AddFilters(rbAnd3.Checked, "([" & GroupBox1.Text & "] IS NULL OR [" & GroupBox1.Text & "] = '')")
         ElseIf cboCondition3.Text = "Is not blank" Then
             txtValue3.Enabled = False
-            AddFilters(rbAnd3.Checked, "[" & GroupBox1.Text & "] IS NOT NULL OR [" & GroupBox1.Text & "] > ''")
+            AddFilters(rbAnd3.Checked, "([" & GroupBox1.Text & "] IS NOT NULL AND Convert([" & GroupBox1.Text & "], 'System.String') > '')")
         Else
             txtValue3.Enabled = True
         End If
@@ -129,6 +130,8 @@ Public Class frmFilterData
             Case "Ends with" 'Option="Ends with" then
                 sBuildCondition = "LIKE '%" & sValue & "'"
         End Select
+        ' With no condition chosen yet there is nothing to add.
+        If sBuildCondition = "" Then Exit Sub
         ' Each value box uses the And button from its own row.
         Dim rbJoin As RadioButton = rbAnd1
         If txtControl Is txtValue2 Then

@@ -363,6 +363,8 @@ Public Class frmMain
                 End If
             Next
         Catch ex As Exception
+            ' An adapter as before any load, so the panel fetches again once the DSN is mended.
+            daODBC = New OdbcDataAdapter
             MsgBox(ODBCHelper.DSNConfiguration.DSNName & " User DSN configuration is needed.")
         Finally
         End Try
@@ -459,6 +461,8 @@ Public Class frmMain
 #End Region
 
     Private Sub daDBCustom_RowUpdated(ByVal sender As Object, ByVal e As OleDbRowUpdatedEventArgs) Handles daDBCustom.RowUpdated
+        ' A row the database refused keeps its changes, so the next save tries it again.
+        If e.Status = UpdateStatus.ErrorsOccurred Then Exit Sub
         If e.StatementType = StatementType.Insert Then
             Dim cmd As New OleDbCommand("SELECT @@IDENTITY", e.Command.Connection)
             e.Row("CustomID") = cmd.ExecuteScalar()

@@ -56,17 +56,17 @@ Public Class frmPic
         End Try
     End Sub
     Private Sub frmPic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        dsCam.XMLPath = getEquiptmentPath()
+        dsCam.LoadXML("Equipment", True)
+        If gCam.Contains("Front") Then
+            ' The element's control name is the text after the last "." in gCam.
+            m_Cam = DirectCast(gFormFront.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), essiCam)
+        Else
+            m_Cam = DirectCast(gFormBack.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), essiCam)
+        End If
         ' camera is Public. When it is set before Load, the SDK is taken as started, enumerated
         ' and connected.
         If camera Is Nothing Then
-            dsCam.XMLPath = getEquiptmentPath()
-            dsCam.LoadXML("Equipment", True)
-            If gCam.Contains("Front") Then
-                ' The element's control name is the text after the last "." in gCam.
-                m_Cam = DirectCast(gFormFront.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), essiCam)
-            Else
-                m_Cam = DirectCast(gFormBack.Controls(gCam.Substring(gCam.LastIndexOf("."c) + 1)), essiCam)
-            End If
             camera = New PELLAVAN.CameraSDK.Camera
             ' Configure to receive events.
             AddHandler camera.Connected, AddressOf Me.camera_Connected

@@ -87,7 +87,8 @@ Public Class frmScript
             sRead.Close()
 
         Catch ex As Exception
-
+            ' A file that cannot be read leaves no earlier script for Run.
+            Me.txtScript.Text = ""
         End Try
 
     End Sub

@@ -70,8 +70,8 @@ Public Class frmSig
         Try
             If picSig.Visible Then
                 ' The backup is made before any delete, because the result path may be the very
-                ' file that was opened.
-                FileIO.FileSystem.CopyFile(m_OldImage, m_OldImage + "old")
+                ' file that was opened; one left by a declined replace is overwritten.
+                FileIO.FileSystem.CopyFile(m_OldImage, m_OldImage + "old", True)
                 sigImage = picSig.Image
             Else
                 ' These size, justify and pen settings apply only to the exported image. The
@@ -121,7 +121,9 @@ Public Class frmSig
                 gRenderBack.RenderSigPic(m_ResultImage)
             End If
         Catch ex As Exception
-
+            ' Nothing was saved: the form stays open to try again or cancel.
+            MsgBox("Save signature failed!" & vbCrLf & ex.Message)
+            Return
         End Try
 
         '   Close This Form

@@ -83,21 +83,24 @@ Public Class frmTextEdit
         ' Without this check an unknown name would quietly fall back to another family instead of
         ' failing.
         If isFont(fontname) Then
-            RichTextBox1.SelectionFont = New Font(fontname, RichTextBox1.SelectionFont.Size, RichTextBox1.SelectionFont.Style, RichTextBox1.SelectionFont.Unit, RichTextBox1.SelectionFont.GdiCharSet)
+            ' A selection of mixed fonts has no SelectionFont: the box's base font is used, as in Bold.
+            Dim realfont As Font = If(RichTextBox1.SelectionFont, RichTextBox1.Font)
+            RichTextBox1.SelectionFont = New Font(fontname, realfont.Size, realfont.Style, realfont.Unit, realfont.GdiCharSet)
         End If
     End Sub
 
     ''' <summary>
-    ''' Typed sizes apply only on Enter, and the IsNumeric check stops the Font constructor from
-    ''' getting text it cannot convert.
+    ''' Typed sizes apply only on Enter, and the checks stop the Font constructor from getting
+    ''' text it cannot convert or a size that is not above zero.
     ''' </summary>
     Private Sub C_SizeBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles C_SizeBox.KeyDown
         'if enter was pressed
         If e.KeyCode = Keys.Enter Then
             'if data was a number
-            If C_SizeBox.Text <> "" And IsNumeric(C_SizeBox.Text) Then
+            If C_SizeBox.Text <> "" And IsNumeric(C_SizeBox.Text) AndAlso CSng(C_SizeBox.Text) > 0 Then
                 'do stuff
-                RichTextBox1.SelectionFont = New Font(RichTextBox1.SelectionFont.Name, C_SizeBox.Text, RichTextBox1.SelectionFont.Style, RichTextBox1.SelectionFont.Unit, RichTextBox1.SelectionFont.GdiCharSet)
+                Dim realfont As Font = If(RichTextBox1.SelectionFont, RichTextBox1.Font)
+                RichTextBox1.SelectionFont = New Font(realfont.Name, C_SizeBox.Text, realfont.Style, realfont.Unit, realfont.GdiCharSet)
             End If
 
         End If

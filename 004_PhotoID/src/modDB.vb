@@ -191,8 +191,9 @@ Module modDB
                     iSuf += 1
                 End While
 
-                ' Every imported field is created as varchar(255).
-                createNewField(sCN & "|255")
+                ' Every imported field is created as varchar(255), and listed so that a later
+                ' column cleaned to the same name gets a suffix.
+                If createNewField(sCN & "|255") Then gFieldList &= "[Custom." & sCN & "]|"
             Next
 
             Dim connDest As OleDbConnection

@@ -98,6 +98,10 @@ Module modLayout
             If File.Exists(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout) Then My.Computer.FileSystem.RenameFile(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout, LayoutName)
 
 
+            ' The open forms, with their unsaved edits, are written to the new files first; the
+            ' original files stay as they were last saved.
+            gCurrLayout = LayoutName
+            SaveLayout()
             ' LoadLayout sets gCurrLayout from gLayout2Open, so the SaveLayout that follows writes
             ' to the new files.
             gLayout2Open = LayoutName
@@ -150,7 +154,7 @@ Module modLayout
         End Try
     End Sub
     ''' <summary>
-    ''' Rebuilds the whole .layout file from the open forms. The old file is deleted and every key
+    ''' Rebuilds the whole .layout file from the open forms. The old file is replaced and every key
     ''' is written again in the order LoadLayout reads them: header first, then Front, then Back,
     ''' with Conditions last.
     ''' </summary>
@@ -163,10 +167,6 @@ Module modLayout
 
             If Not Directory.Exists(sWorkspace & gCurrLayout & "_images\") Then
                 Directory.CreateDirectory(sWorkspace & gCurrLayout & "_images\")
-            End If
-
-            If File.Exists(strXMLPath) Then
-                File.Delete(strXMLPath)
             End If
 
             g_xmlLayout.XMLPath = strXMLPath
@@ -281,12 +281,17 @@ Module modLayout
             ' replacing the previous one.
             gFormFront.GetFormImage(sWorkspace & gCurrLayout & "_images\me.bmp")
 
+            ' The old file goes only once the new one is complete, so a failure above keeps it.
+            If File.Exists(strXMLPath) Then
+                File.Delete(strXMLPath)
+            End If
             g_xmlLayout.SaveXML()
 
             If frmDB.pnlDBConfig.Enabled = False Then frmDB.pnlDBConfig.Enabled = True
             MsgBox(gCurrLayout & " successfully saved.")
         Catch ex As Exception
             ErrorLog("SaveLayout !" & ex.Message)
+            MsgBox("Save layout failed!")
         End Try
     End Sub
     ''' <summary>

@@ -220,7 +220,8 @@ Module modMain
     ''' Format is family,size,style. For example, Arial 12 pt bold gives "Arial,12,1".
     ''' </summary>
     Public Function Font2String(ByVal Input As Font) As String
-        Font2String = Input.FontFamily.Name & "," & Input.Size & "," & CType(Input.Style, Int32)
+        ' The size is written with a point whatever the culture, so its comma cannot split it.
+        Font2String = Input.FontFamily.Name & "," & Input.Size.ToString(Globalization.CultureInfo.InvariantCulture) & "," & CType(Input.Style, Int32)
     End Function
 
     Public Function FontFromString(ByVal Input As String) As Font
@@ -229,7 +230,7 @@ Module modMain
         Dim s() As String = Input.Split(CChar(","))
 
         ' The input must have at least three comma-separated parts, or this throws to the caller.
-        FontFromString = New Font(s(0), CSng(s(1)), _
+        FontFromString = New Font(s(0), Single.Parse(s(1), Globalization.CultureInfo.InvariantCulture), _
             CType(Int32.Parse(s(2)), FontStyle))
 
     End Function

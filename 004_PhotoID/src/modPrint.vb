@@ -373,6 +373,12 @@ Module modPrint
                 ' Normal mode copies the top-left w by h pixels of the image, as the picture box
                 ' shows it.
                 pic_rect_src = New RectangleF(0, 0, w, h)
+
+            Case PictureBoxSizeMode.Zoom
+                ' The whole image, scaled to fit the box and centred, as the picture box shows it.
+                Dim zoom As Single = Math.Min(w / pic.Image.Width, h / pic.Image.Height)
+                pic_rect_src = New RectangleF(0, 0, pic.Image.Width, pic.Image.Height)
+                pic_rect_dest = New RectangleF(l + (w - pic.Image.Width * zoom) / 2, t + (h - pic.Image.Height * zoom) / 2, pic.Image.Width * zoom, pic.Image.Height * zoom)
         End Select
 
         ' Draw the image to the page.

@@ -213,6 +213,11 @@ Public Class CaptureTests
         End Using
         Environment.SetEnvironmentVariable("PELLAVAN_CAMERA_SCENE", strScene)
         UI(Sub()
+               ' A camera handed in before the form loads: the form still finds its layer and devices.
+               Using given As New frmPic With {.camera = New PELLAVAN.CameraSDK.Camera}
+                   given.Show()
+                   Assert.Equal("PELLAVAN Camera", given.cboDevices.Text)
+               End Using
                ClickLayer("Camera1")
                Dim frm As frmPic = Pic()
                Assert.Equal("PELLAVAN Camera", frm.cboDevices.Text)
@@ -306,20 +311,35 @@ Public Class CaptureTests
     Public Sub SignatureFromFileIsCopiedUnchanged()
         IssueCard()
         Dim strFile As String = Quarters(120, 40, "sig.gif")
-        Dim shown As Boolean
+        Dim shown As Boolean, bOpenAfterFailure As Boolean
         UI(Sub()
+               File.WriteAllText(Images() & "Ann.gif", "older")
                ' The file dialog opens from within the modal frmSig: the next answers take it.
                OnDialog(Sub(f) f.BeginInvoke(New Action(AddressOf CType(f, frmSig).btnOpen.PerformClick)))
                OnDialog(OpenFile(strFile))
                OnDialog(Sub(f)
                             shown = CType(f, frmSig).picSig.Visible
-                            CType(f, frmSig).btnAccept.PerformClick()
+                            f.BeginInvoke(Sub()
+                                              ' The opened file gone: the failure is shown and the form stays.
+                                              Dim bytes() As Byte = File.ReadAllBytes(strFile)
+                                              File.Delete(strFile)
+                                              CType(f, frmSig).btnAccept.PerformClick()
+                                              bOpenAfterFailure = f.Visible
+                                              File.WriteAllBytes(strFile, bytes)
+                                              ' Replacing declined, then accepted.
+                                              Reply("No")
+                                              CType(f, frmSig).btnAccept.PerformClick()
+                                              Reply("Yes")
+                                              CType(f, frmSig).btnAccept.PerformClick()
+                                          End Sub)
                         End Sub)
                ClickLayer("Signature2")
                Assert.Equal(File.ReadAllBytes(strFile), File.ReadAllBytes(Images() & "Ann.gif"))
                Assert.False(File.Exists(strFile & "old"))
            End Sub)
         Assert.True(shown)
+        Assert.True(bOpenAfterFailure)
+        Assert.Contains(Messages, Function(m) m.StartsWith("Save signature failed!"))
         Assert.Equal("Ann.gif", RecordValue("SignatureLink"))
     End Sub
 

@@ -119,6 +119,14 @@ Public Class DataTests
                MainForm.gridDB1.BeginEdit(True)
                MainForm.gridDB1.EditingControl.Text = "Bobby"
                MainForm.gridDB1.EndEdit()
+               ' An edit the database refuses stays in the grid and goes at the next save.
+               CustomRows("CREATE TRIGGER refuse BEFORE UPDATE ON tblESSI WHEN NEW.Name = 'Zed' BEGIN SELECT RAISE(ABORT, 'refused'); END")
+               MainForm.gridDB1.CurrentCell = MainForm.gridDB1.Rows(2).Cells("Name")
+               MainForm.gridDB1.BeginEdit(True)
+               MainForm.gridDB1.EditingControl.Text = "Zed"
+               MainForm.gridDB1.EndEdit()
+               CustomRows("DROP TRIGGER refuse")
+               MainForm.UpdateDBGrid()
 
                OnDialog(Sub(f)
                             Dim dlg As frmFilterData = CType(f, frmFilterData)
@@ -136,6 +144,7 @@ Public Class DataTests
                Assert.True(DataPane.Visible)
            End Sub)
         Assert.Equal("Bobby", CustomRows("SELECT Name FROM tblESSI WHERE Age = '41'").Rows(0)(0))
+        Assert.Equal("Zed", CustomRows("SELECT Name FROM tblESSI WHERE Age = '29'").Rows(0)(0))
     End Sub
 
     <Fact>
@@ -164,6 +173,11 @@ Public Class DataTests
                Assert.Equal("PhotoID|public.people|photo|signature", DSNConfiguration.Merge2String)
                Assert.Equal("public.people", DataPane.cboTable.SelectedItem)
 
+               ' A first load that fails (the DSN gone) is fetched again once the DSN is back.
+               DSNConfiguration = New DSNConfig("Gone|public.people|photo|signature")
+               MainForm.WeltevelMenu1.chkMain.Checked = True
+               MainForm.WeltevelMenu1.chkMain.Checked = False
+               DSNConfiguration = New DSNConfig("PhotoID|public.people|photo|signature")
                MainForm.WeltevelMenu1.chkMain.Checked = True
                Assert.Equal("Record Count = 4", MainForm.tssRecordCount.Text)
                Filter("age", "41")
@@ -282,6 +296,10 @@ Public Class DataTests
                Dim expect = {({"Equals", "= 'O''Hara'"}), ({"Does not equal", "<> 'O''Hara'"}), ({"Greater than", "> 'O''Hara'"}),
                              ({"Less than", "< 'O''Hara'"}), ({"Contains", "LIKE '%O''Hara%'"}), ({"Does not contain", "NOT LIKE '%O''Hara%'"}),
                              ({"Begins with", "LIKE 'O''Hara%'"}), ({"Ends with", "LIKE '%O''Hara'"})}
+               ' A value left before a condition is chosen adds nothing.
+               dlg.txtValue2.Text = "O'Hara"
+               LostFocus(dlg.txtValue2)
+               Assert.Equal("", dlg.txtResult.Text)
                For Each pair In expect
                    dlg.txtResult.Text = ""
                    dlg.cboCondition2.SelectedItem = pair(0)
@@ -297,8 +315,8 @@ Public Class DataTests
                LostFocus(dlg.txtValue2)
                LostFocus(dlg.txtValue2)
                dlg.cboCondition3.SelectedItem = "Is not blank"
-               Assert.Equal(String.Join(vbCrLf, "[Last Name] IS NULL OR [Last Name] = ''", "OR", "[Last Name] LIKE '%O''Hara'",
-                                        "AND", "[Last Name] IS NOT NULL OR [Last Name] > ''"), dlg.txtResult.Text)
+               Assert.Equal(String.Join(vbCrLf, "([Last Name] IS NULL OR [Last Name] = '')", "OR", "[Last Name] LIKE '%O''Hara'",
+                                        "AND", "([Last Name] IS NOT NULL AND Convert([Last Name], 'System.String') > '')"), dlg.txtResult.Text)
                dlg.btnClear.PerformClick()
                Assert.Equal("", dlg.txtResult.Text)
                dlg.Dispose()
@@ -326,7 +344,7 @@ Public Class DataTests
     Public Sub ImportColumnNamesAndSuffixes()
         Start()
         NewLayout("Card1")
-        Dim strCsv As String = Csv("First Name,No.#,Dept-2", "Ann,7,A", "Bob,8,B")
+        Dim strCsv As String = Csv("First Name,No.#,Dept-2,Dept 2", "Ann,7,A,a", "Bob,8,B,b")
         UI(Sub()
                DataPane.rbtnCustom.Checked = True
                createNewField("FirstName|50")
@@ -336,8 +354,8 @@ Public Class DataTests
                Assert.False(ImportTextFileEX(Path.Combine(NewFolder(), "none.csv"), "tblESSI"))
            End Sub)
         Dim dt As DataTable = CustomRows("SELECT * FROM tblESSI ORDER BY CustomID")
-        Assert.Equal({"FirstName12", "No", "Dept2"}, dt.Columns.Cast(Of DataColumn).Skip(5).Select(Function(c) c.ColumnName))
-        Assert.Equal("Bob|8|B", dt.Rows(1)("FirstName12") & "|" & dt.Rows(1)("No") & "|" & dt.Rows(1)("Dept2"))
+        Assert.Equal({"FirstName12", "No", "Dept2", "Dept21"}, dt.Columns.Cast(Of DataColumn).Skip(5).Select(Function(c) c.ColumnName))
+        Assert.Equal("Bob|8|B|b", dt.Rows(1)("FirstName12") & "|" & dt.Rows(1)("No") & "|" & dt.Rows(1)("Dept2") & "|" & dt.Rows(1)("Dept21"))
         Assert.True(IsDBNull(dt.Rows(1)("FirstName")))
     End Sub
 

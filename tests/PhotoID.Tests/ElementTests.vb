@@ -207,11 +207,20 @@ Public Class ElementTests
                Assert.Equal("Name:", CType(Layer(gFormFront, "Text1"), essiText).Text)
 
                Dim rtb As essiRTB = Layer(gFormFront, "RichText2")
-               Dim align As HorizontalAlignment
+               Dim align As HorizontalAlignment, size As Single
                PickNode("Front", "RichText2")
                OnDialog(Sub(f)
                             Dim te As frmTextEdit = f
+                            ' A size of 0 is not taken; one typed on a selection of mixed fonts is.
+                            Dim enter = Sub() GetType(ToolStripControlHost).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(te.C_SizeBox, {New KeyEventArgs(Keys.Enter)})
+                            te.RichTextBox1.Select(0, 1)
+                            te.C_Bold.PerformClick()
                             te.RichTextBox1.Select(0, te.RichTextBox1.TextLength)
+                            te.C_SizeBox.Text = "0"
+                            enter()
+                            te.C_SizeBox.Text = "14"
+                            enter()
+                            size = te.RichTextBox1.SelectionFont.Size
                             te.C_Bold.PerformClick()
                             te.C_Italic.PerformClick()
                             te.C_Underline.PerformClick()
@@ -222,6 +231,7 @@ Public Class ElementTests
                gFormFront.tsmiTextEdit.PerformClick()
                ' (Mono's RTF drops paragraph alignment, so it is read in the dialog)
                Assert.Equal(HorizontalAlignment.Center, align)
+               Assert.Equal(14, size)
                rtb.Select(0, rtb.TextLength)
                Assert.Equal(FontStyle.Bold Or FontStyle.Italic Or FontStyle.Underline, rtb.SelectionFont.Style)
                ' Opened again, the dialog shows the formats; Text Color colours the selection.

@@ -233,11 +233,17 @@ Public Class PrintTests
         File.WriteAllText(Path.Combine(images, "Good.vbs"), "Sub Main" & vbCrLf & "  x = 1" & vbCrLf & "End Sub")
         File.WriteAllText(Path.Combine(images, "Bad.vbs"), "Sub Other" & vbCrLf & "End Sub")
         File.WriteAllText(Path.Combine(images, "notes.txt"), "")
-        Dim listed As String() = Nothing, shown As String = Nothing, bOpenAfterBad As Boolean, bOpenAfterGood As Boolean
+        File.WriteAllText(Path.Combine(images, "Gone.vbs"), "Sub Main" & vbCrLf & "End Sub")
+        Dim listed As String() = Nothing, shown As String = Nothing, kept As String = Nothing, bOpenAfterBad As Boolean, bOpenAfterGood As Boolean
         UI(Sub()
                OnDialog(Sub(f)
                             Dim dlg As frmScript = CType(f, frmScript)
                             listed = dlg.lstScript.Items.Cast(Of String).OrderBy(Function(s) s).ToArray()
+                            ' A listed script gone before it is picked leaves nothing of the one before.
+                            dlg.lstScript.SelectedItem = "Good.vbs"
+                            File.Delete(Path.Combine(images, "Gone.vbs"))
+                            dlg.lstScript.SelectedItem = "Gone.vbs"
+                            kept = dlg.txtScript.Text
                             dlg.lstScript.SelectedItem = "Bad.vbs"
                             ' Run's message box is answered in the dialog's own loop.
                             dlg.BeginInvoke(New Action(AddressOf dlg.btnRun.PerformClick))
@@ -252,7 +258,8 @@ Public Class PrintTests
                         End Sub)
                MainForm.WeltevelMenu1.btnScript.PerformClick()
            End Sub)
-        Assert.Equal({"Bad.vbs", "Good.vbs"}, listed)
+        Assert.Equal({"Bad.vbs", "Gone.vbs", "Good.vbs"}, listed)
+        Assert.Equal("", kept)
         Assert.True(bOpenAfterBad)
         Assert.Contains("Run script ERROR!", Messages)
         Assert.StartsWith("Sub Main", shown)
@@ -315,6 +322,9 @@ Public Class PrintTests
         Dim normal As Bitmap = paint(PictureBoxSizeMode.Normal, 10)
         Assert.Equal(Color.Red.ToArgb(), normal.GetPixel(19, 29).ToArgb())
         Assert.Equal(Color.White.ToArgb(), normal.GetPixel(21, 15).ToArgb())
+        ' Zoom: the whole image at half size (20x20), centred across the 80 wide box.
+        Dim zoomed As Bitmap = paint(PictureBoxSizeMode.Zoom, 80)
+        Assert.Equal({Color.White, Color.Red, Color.Blue, Color.White}.Select(Function(c) c.ToArgb()), {35, 45, 55, 65}.Select(Function(x) zoomed.GetPixel(x, 20).ToArgb()))
     End Sub
 
     ' Rules: a two-sided job prints the front, then the back, each page in its face's

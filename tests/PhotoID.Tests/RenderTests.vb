@@ -191,11 +191,12 @@ Public Class RenderTests
                         End Sub)
                MainForm.WeltevelMenu1.btnCondition.PerformClick()
                MainForm.WeltevelMenu1.btnSave.PerformClick()
-               ' Saved as another layout, which reopens it from the file.
-               gConditions = ""
+               ' Saved as another layout, then reopened from its file.
                OnDialog(Typed("Card2"))
                MainForm.WeltevelMenu1.btnSaveAs.PerformClick()
                Assert.Equal("Card2", gCurrLayout)
+               gConditions = ""
+               LoadLayout()
                MainForm.WeltevelMenu1.chkMain.Checked = True
                DoubleClickRow(0)
                Assert.Equal(Color.Red.ToArgb, gRenderFront.Controls("Text1").BackColor.ToArgb)
@@ -214,7 +215,14 @@ Public Class RenderTests
                AddLayer(gFormFront, "Camera")
                OnDialog(Sub(f)
                             WriteRule(CType(f, frmCondition), "dept", "=", "HR", "ElementSize", New Size(60, 70))
-                            Press("Save Condition")(f)
+                            CType(f, frmCondition).txtDataValue.Focus()
+                            Raise(f, "ProcessDialogKey", Keys.Enter)
+                        End Sub)
+               MainForm.WeltevelMenu1.btnCondition.PerformClick()
+               ' Enter saved the rule; Esc closes without saving.
+               OnDialog(Sub(f)
+                            WriteRule(CType(f, frmCondition), "dept", "=", "IT", "ElementSize", New Size(20, 20))
+                            Raise(f, "ProcessDialogKey", Keys.Escape)
                         End Sub)
                MainForm.WeltevelMenu1.btnCondition.PerformClick()
                MainForm.WeltevelMenu1.btnSave.PerformClick()

@@ -73,6 +73,12 @@ Public Class StartTests
             ' The face's grid is in the picture, not only the form's plain background.
             Assert.True(Enumerable.Range(0, bmp.Width).Select(Function(x) bmp.GetPixel(x, 21).ToArgb).Distinct.Count > 1)
         End Using
+        ' A preview that cannot be written: the save says so and the saved layout stays.
+        File.Delete(Layouts(data, "Card1_images", "me.bmp"))
+        Directory.CreateDirectory(Layouts(data, "Card1_images", "me.bmp"))
+        UI(Sub() MainForm.WeltevelMenu1.btnSave.PerformClick())
+        Assert.Contains("Save layout failed!", Messages)
+        Assert.True(File.Exists(Layouts(data, "Card1.layout")))
     End Sub
 
     <Fact>
@@ -109,9 +115,15 @@ Public Class StartTests
         NewLayout("Card1")
         UI(Sub()
                MainForm.WeltevelMenu1.btnSave.PerformClick()
+               ' A layer added and not saved goes into the copy, not into the original.
+               gFormFront.FaceSelected()
+               MainForm.WeltevelMenu1.btnTextElement.PerformClick()
                OnDialog(Typed("Card2"))
                MainForm.WeltevelMenu1.btnSaveAs.PerformClick()
+               Assert.NotNull(gFormFront.Controls("Text1"))
            End Sub)
+        Assert.Contains("Text1", File.ReadAllText(Layouts(data, "Card2.layout")))
+        Assert.DoesNotContain("Text1", File.ReadAllText(Layouts(data, "Card1.layout")))
         Assert.Equal("Card2", UI(Function() gCurrLayout))
         Assert.True(File.Exists(Layouts(data, "Card2.layout")))
         Assert.True(File.Exists(Layouts(data, "Card2_images", "me.bmp")))
@@ -230,6 +242,16 @@ Public Class StartTests
             End Using
         End Using
         Assert.ThrowsAny(Of Exception)(Function() FontFromString("Arial,12"))
+        ' A fractional size under a culture with a decimal comma.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using f As New Font("Arial", 8.25F, FontStyle.Bold), back As Font = FontFromString(Font2String(f))
+                Assert.Equal({8.25F, 1}, {back.Size, CSng(back.Style)})
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
