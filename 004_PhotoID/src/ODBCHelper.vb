@@ -23,12 +23,19 @@ Module ODBCHelper
         ' Only the current user's data sources are read. Machine-wide sources under
         ' HKEY_LOCAL_MACHINE are not listed.
         Dim objRegSoftware As RegistryKey = Registry.CurrentUser.OpenSubKey("Software")
+        Dim objRegParent As RegistryKey
         If Not objRegSoftware Is Nothing Then
-            objRegSoftware = objRegSoftware.OpenSubKey("ODBC")
+            objRegParent = objRegSoftware
+            objRegSoftware = objRegParent.OpenSubKey("ODBC")
+            objRegParent.Close()
             If Not objRegSoftware Is Nothing Then
-                objRegSoftware = objRegSoftware.OpenSubKey("ODBC.INI")
+                objRegParent = objRegSoftware
+                objRegSoftware = objRegParent.OpenSubKey("ODBC.INI")
+                objRegParent.Close()
                 If Not objRegSoftware Is Nothing Then
-                    objRegSoftware = objRegSoftware.OpenSubKey("ODBC Data Sources")
+                    objRegParent = objRegSoftware
+                    objRegSoftware = objRegParent.OpenSubKey("ODBC Data Sources")
+                    objRegParent.Close()
                     If Not objRegSoftware Is Nothing Then
                         For i As Integer = 0 To objRegSoftware.ValueCount - 1
                             strDisplay = objRegSoftware.GetValueNames(i) & vbLf & objRegSoftware.GetValue(objRegSoftware.GetValueNames(i))
@@ -101,8 +108,9 @@ Module ODBCHelper
             .Driver = strDriver
         End With
 
+        Dim Cn As OdbcConnection = Nothing
         Try
-            Dim Cn As New OdbcConnection(CnODBCStr.ConnectionString)
+            Cn = New OdbcConnection(CnODBCStr.ConnectionString)
             Cn.Open()
             Dim tbl As DataTable = Cn.GetSchema("Tables")
             For lp As Integer = 0 To tbl.Rows.Count - 1
@@ -139,6 +147,8 @@ Module ODBCHelper
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Data Load Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            If Cn IsNot Nothing Then Cn.Dispose()
         End Try
         lstTables.Sort()
         Return lstTables
@@ -176,6 +186,7 @@ Module ODBCHelper
                 lstFields.Add(objField.ColumnName)  ' Add to the list of fields
             Next
         Catch ex As Exception
+            ErrorLog("GetFieldList !" & ex.Message)
         End Try
 
         ' Sort the list of fields

@@ -78,6 +78,8 @@ Public Class cDrawRichTextBoxToBitmap
         'send the message - the lp parameter contains pointer to our object
         Dim res As Integer = SendMessageA(RTB.Handle, EM_FORMATRANGE, _
         True, pointer)
+        'a second message with a null pointer frees the control's cached device data
+        SendMessageA(RTB.Handle, EM_FORMATRANGE, False, IntPtr.Zero)
 
         'deallocate the memory
         Marshal.FreeCoTaskMem(pointer)

@@ -73,6 +73,8 @@ Public Class frmLayout
     Private Sub uProperties_ValueChanged(ByVal PropChange As String) Handles uProperties.ValueChanged
         Select Case PropChange
             Case "FaceImage"
+                ' The image replaced is disposed, freeing its file, unless an issue-mode face still shows it.
+                Dim imgOld As Image = Me.BackgroundImage
                 If Len(uProperties.ImagePath) > 0 Then
                     ' Image.FromFile holds the file open while the image lives and throws if the
                     ' path is missing or not an image.
@@ -80,6 +82,7 @@ Public Class frmLayout
                 Else
                     If Me.BackgroundImage IsNot Nothing Then Me.BackgroundImage = Nothing
                 End If
+                If imgOld IsNot Nothing And gRenderFront Is Nothing Then imgOld.Dispose()
             Case "Orientation"
                 SetOrientation()
         End Select
@@ -136,6 +139,7 @@ Public Class frmLayout
                 If cCMS.IsVisible Then
                     cCMS.Remove(True)
                 End If
+                ctrl.Dispose()
                 Exit For
             End If
         Next
@@ -289,6 +293,7 @@ Public Class frmLayout
         g.DrawLine(Pens.White, Width - 1, 0, Width - 1, Height - 11)
 
         pBLinesDot.Dispose()
+        g.Dispose()
         Me.pnlFace.BackgroundImage = bmpBGND
     End Sub
     Sub Object_Selected(source As System.Object, e As System.EventArgs)
@@ -358,6 +363,7 @@ Public Class frmLayout
         If frmTE.ResponseValue Then
             ctlRTB.Rtf = frmTE.RichTextBox1.Rtf
         End If
+        frmTE.Dispose()
     End Sub
     Private Sub tsmiTextEdit_Click(sender As Object, e As EventArgs) Handles tsmiTextEdit.Click
         ' if rtb is not nothing then text edit has already been loaded from it's rtb menu
@@ -417,8 +423,11 @@ Public Class frmLayout
             If Me.Controls(i).Visible Then Me.Controls(i).DrawToBitmap(bitmap1, Me.Controls(i).Bounds)
         Next
         '' Save the Bitmap to a file (GDI+ opens the path itself, so "\" is made the system's separator)
-        bitmap1.Save(strSavePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
-        bitmap1.Dispose()
+        Try
+            bitmap1.Save(strSavePath.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        Finally
+            bitmap1.Dispose()
+        End Try
     End Sub
 
 End Class

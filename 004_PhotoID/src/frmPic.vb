@@ -276,6 +276,8 @@ Public Class frmPic
             croppedBitmap = New Bitmap(pnlImage.Width - 17, pnlImage.Height - 17)
             Dim grDraw As Graphics = Graphics.FromImage(croppedBitmap)
             grDraw.DrawImage(displayBitmap, 0, 0, cropArea, GraphicsUnit.Pixel)
+            grDraw.Dispose()
+            displayBitmap.Dispose()
             m_ResultImage = My.Forms.frmMain.tssWorkspace.Text & gCurrLayout & "_images\" & strFileName & ".jpg"
             ' If the user declines the replace, the result is False and btnAccept hides the form
             ' without placing the picture.
@@ -292,6 +294,8 @@ Public Class frmPic
         Catch exp As Exception
             MsgBox("Save image failed. ")
             Return False
+        Finally
+            If croppedBitmap IsNot Nothing Then croppedBitmap.Dispose()
         End Try
 
     End Function

@@ -318,13 +318,14 @@ Public Class frmTextEdit
         ' below compares names instead of relying on the Catch.
         Try
             'attempts to make font of that name
-            Dim realfont As New Font(obj, 8, FontStyle.Regular, GraphicsUnit.Document, 0)
+            Using realfont As New Font(obj, 8, FontStyle.Regular, GraphicsUnit.Document, 0)
 
-            'if font was created by obj (font was created succsessfully)
-            If realfont.Name.ToLower = obj.ToLower Then
-                ' The comparison ignores case, so "arial" matches a created "Arial".
-                Return True
-            End If
+                'if font was created by obj (font was created succsessfully)
+                If realfont.Name.ToLower = obj.ToLower Then
+                    ' The comparison ignores case, so "arial" matches a created "Arial".
+                    Return True
+                End If
+            End Using
         Catch ex As Exception
             'error detected mean font didn't exist
             Return False

@@ -83,6 +83,8 @@ Module modDB
         Catch ex As Exception
             createNewField = False
             ErrorLog("createNewField !" & ex.Message)
+        Finally
+            If dbconn IsNot Nothing Then dbconn.Dispose()
         End Try
 
 
@@ -96,10 +98,11 @@ Module modDB
         ' The trailing "]" makes this an exact match against entries like "[Custom.Dept]|". It is
         ' not a prefix match.
         Dim bCustField As Boolean = gFieldList.Contains("Custom." & sFieldname & "]")
+        Dim dbconn As OleDbConnection = Nothing
         Try
             Dim lResp As MsgBoxResult = MsgBox("Delete field will remove data.", MsgBoxStyle.YesNo, "Warning")
             If lResp = MsgBoxResult.Yes Then
-                Dim dbconn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gCustomDB & ";")
+                dbconn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gCustomDB & ";")
                 Dim cmd As OleDbCommand
                 dbconn.Open()
                 ' A column is dropped only if it is listed, but a confirmed delete still returns
@@ -115,6 +118,9 @@ Module modDB
             End If
         Catch ex As Exception
             DeleteCustomField = False
+            ErrorLog("DeleteCustomField !" & ex.Message)
+        Finally
+            If dbconn IsNot Nothing Then dbconn.Dispose()
         End Try
 
     End Function
@@ -144,6 +150,8 @@ Module modDB
         frmMain.Cursor = Cursors.WaitCursor
 
         ImportTextFileEX = False
+        Dim connection As OleDbConnection = Nothing
+        Dim connDest As OleDbConnection = Nothing
 
         Try
             ' For "C:\data\rows.txt", the folder "C:\data" becomes the Jet text data source and
@@ -154,7 +162,6 @@ Module modDB
             Dim sFolder = Left(TextFile, Len(TextFile) - Len(sFilename) - 1)
             Dim sConnection = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sFolder & ";Extended Properties=Text;"
 
-            Dim connection As OleDbConnection
             connection = New OleDbConnection(sConnection)
 
             'Open connection
@@ -196,7 +203,6 @@ Module modDB
                 If createNewField(sCN & "|255") Then gFieldList &= "[Custom." & sCN & "]|"
             Next
 
-            Dim connDest As OleDbConnection
             connDest = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gCustomDB & ";")
             connDest.Open()
 
@@ -242,6 +248,9 @@ Module modDB
             ImportTextFileEX = True
         Catch ex As Exception
             MsgBox("Import data failed!")
+        Finally
+            If connection IsNot Nothing Then connection.Dispose()
+            If connDest IsNot Nothing Then connDest.Dispose()
         End Try
         ' The cursor is restored even after a failed import, because the Catch does not rethrow.
         frmMain.Cursor = Cursors.Default

@@ -125,6 +125,7 @@ Module modPrint
                     m_Val = CleanMagValue(gMagneticStripe.Track3)
                     e.Graphics.DrawString(m_Val, myFont, Brushes.Black, 5, 20)
                 End If
+                myFont.Dispose()
 
                 e.HasMorePages = False
 
@@ -197,9 +198,9 @@ Module modPrint
 
             Dim bBackGround As New SolidBrush(lblWork.BackColor)
 
-            If lblWork.BorderStyle <> System.Windows.Forms.BorderStyle.None Then gr.DrawRectangle(Pens.Black, ctl_left, ctl_top, ctl_width, ctl_height)
-
             If lblWork.BackColor <> Color.White Then gr.FillRectangle(bBackGround, ctl_left, ctl_top, ctl_width, ctl_height)
+
+            If lblWork.BorderStyle <> System.Windows.Forms.BorderStyle.None Then gr.DrawRectangle(Pens.Black, ctl_left, ctl_top, ctl_width, ctl_height)
 
             Dim rectF1 As RectangleF
 
@@ -228,9 +229,12 @@ Module modPrint
                 Call DrawAngleText(bmpTmp, ctlText)
                 picTmp.Image = bmpTmp
                 DrawPictureBox(picTmp, gr, ctl_left, ctl_top, ctl_width, ctl_height)
+                picTmp.Dispose()
+                bmpTmp.Dispose()
             End If
 
             bForeGround.Dispose()
+            bBackGround.Dispose()
         ElseIf ctlType = "PictureBox" Then
             Dim picTmp As PictureBox = ctl
 
@@ -312,6 +316,8 @@ Module modPrint
         gr.DrawString(angleTextBox.Text, angleTextBox.Font, txtBrush, 0, 0)
 
         gr.ResetTransform()
+        txtBrush.Dispose()
+        gr.Dispose()
     End Sub
 
     Private Sub DrawPictureBox(ByVal ctl As Control, _
