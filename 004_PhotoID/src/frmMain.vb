@@ -199,8 +199,8 @@ Public Class frmMain
             Dim sType As String = ""
             If sFieldName = "" Or txtFilter.TextLength = 0 Then Exit Sub
             If lProperties.DBMode = "Custom" Then
-                ' In Custom mode every field is treated as text.
-                sType = "System.String"
+                ' The column's own type: CustomID is a number, the added fields are text.
+                sType = dsICustom.Tables(0).Columns(sFieldName).DataType.ToString()
             ElseIf lProperties.DBMode = "ODBC" Then
                 For Each column As DataColumn In CType(bsODBC.DataSource, DataTable).Columns
                     If column.ColumnName = sFieldName Then
