@@ -267,7 +267,7 @@ Public Class frmPic
             If gCamLinkName.Length > 0 Then
                 strFileName = gCamLinkName
             Else
-                strFileName = Date.Now.ToString("yyyyMMddhhmmss")
+                strFileName = Date.Now.ToString("yyyyMMddHHmmss")
             End If
 
             ' The image is redrawn at its on-screen size so that cropArea, in panel pixels,

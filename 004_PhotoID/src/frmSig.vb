@@ -219,7 +219,7 @@ Public Class frmSig
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click
         If ofdImage.ShowDialog() = DialogResult.OK Then
             Dim bmp As New Bitmap(ofdImage.FileName)
-            bmp.MakeTransparent(Color.Black)
+            bmp.MakeTransparent(Color.White)
             picSig.Visible = True
             ' Copying lets the loaded bitmap be disposed, which releases the lock on the source
             ' file.
