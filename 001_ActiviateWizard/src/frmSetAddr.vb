@@ -1,5 +1,3 @@
-Imports System.IO
-
 Public Class frmSetAddr
 
     Private Sub frmSetAddr_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -1,11 +1,3 @@
-Imports System.IO
-Imports System.Linq
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports ActiviateWizard
-
 ' Starts the activation server stand-in on a free localhost port and points the wizard at it: the
 ' web service setting, and rs.ini / pd.ini beside the program (the test host's folder, which is
 ' what Application.StartupPath gives here). Files it wrote are removed at the end.
