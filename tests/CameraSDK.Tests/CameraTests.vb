@@ -1,7 +1,3 @@
-Imports System.Drawing
-Imports System.IO
-Imports PELLAVAN.CameraSDK
-
 Public Class CameraTests
     ' As frmPic does: start, enumerate (the list arrives through DeviceListEventArgs), connect to
     ' the listed name (handed back through ConnectionEventArgs) and release a shot to a file.
