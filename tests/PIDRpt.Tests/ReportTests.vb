@@ -1,10 +1,3 @@
-Imports System.Data
-Imports System.IO
-Imports System.Reflection
-Imports System.Windows.Forms
-Imports Mono.Data.Sqlite
-Imports PIDRpt
-
 ''' <summary>
 ''' Drives rptMain as the program starts it: PhotoID's settings file names a layout whose custom
 ''' database, made from the template "Custom", has a few added columns and rows.
