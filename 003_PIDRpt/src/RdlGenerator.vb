@@ -40,7 +40,7 @@ Public Class RdlGenerator
             New XElement(ns + "TableColumns", SelectedFields.Select(Function(f) New XElement(ns + "TableColumn", New XElement(ns + "Width", "1.5in")))))
     End Function
 
-    ''' <summary>One table row with a text box a selected field; value gives each box's value.</summary>
+    ''' <summary>One table row with a text box for each selected field; value gives each box's value.</summary>
     Private Function CreateRow(ByVal prefix As String, ByVal value As Func(Of String, String), ByVal style As XElement) As XElement
         Return New XElement(ns + "TableRow",
             New XElement(ns + "TableCells", SelectedFields.Select(Function(f, i) New XElement(ns + "TableCell",
