@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ''' <summary>
 ''' Barcode layer: a picture of ElementText in the chosen symbology, drawn by ZXing.Net and turned
 ''' in steps of 90 degrees. Text the symbology cannot hold shows as a grey frame with the text.

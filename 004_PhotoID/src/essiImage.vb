@@ -1,6 +1,3 @@
-Imports System.ComponentModel
-Imports System.Drawing.Design
-
 ''' <summary>
 ''' Image layer: a PictureBox holding the picture as loaded (that is what the layout saves); Angle
 ''' turns it only where it is drawn.

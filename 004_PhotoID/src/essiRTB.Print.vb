@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 Partial Class essiRTB
 
     ''' <summary>

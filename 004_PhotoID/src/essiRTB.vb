@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ''' <summary>
 ''' Rich text layer: a read-only RichTextBox edited through frmTextEdit (its context menu). Its
 ''' Print method is in essiRTB.Print.vb.

@@ -1,6 +1,3 @@
-Imports System.ComponentModel
-Imports System.Drawing.Drawing2D
-
 ''' <summary>
 ''' Shape layer: a rectangle drawn with its border and fill, its chosen corners rounded by
 ''' Curvature (the corner radius in pixels).

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ''' <summary>
 ''' Text layer: a Label that shows its uProperties. An Angle other than 0 draws the text turned
 ''' about the centre of the layer.
