@@ -47,10 +47,10 @@ Public Class essiShape
         Dim nCorners As Integer = CInt(uProperties.CurveCorners)
         If d < 1 Then nCorners = 0
         path.StartFigure()
-        If (nCorners And 1) <> 0 Then path.AddArc(rc.X, rc.Y, d, d, 180, 90) Else path.AddLine(rc.X, rc.Y, rc.X, rc.Y)
-        If (nCorners And 2) <> 0 Then path.AddArc(rc.Right - d, rc.Y, d, d, 270, 90) Else path.AddLine(rc.Right, rc.Y, rc.Right, rc.Y)
-        If (nCorners And 8) <> 0 Then path.AddArc(rc.Right - d, rc.Bottom - d, d, d, 0, 90) Else path.AddLine(rc.Right, rc.Bottom, rc.Right, rc.Bottom)
-        If (nCorners And 4) <> 0 Then path.AddArc(rc.X, rc.Bottom - d, d, d, 90, 90) Else path.AddLine(rc.X, rc.Bottom, rc.X, rc.Bottom)
+        If (nCorners And CurveCorners.TopLeft) <> 0 Then path.AddArc(rc.X, rc.Y, d, d, 180, 90) Else path.AddLine(rc.X, rc.Y, rc.X, rc.Y)
+        If (nCorners And CurveCorners.TopRight) <> 0 Then path.AddArc(rc.Right - d, rc.Y, d, d, 270, 90) Else path.AddLine(rc.Right, rc.Y, rc.Right, rc.Y)
+        If (nCorners And CurveCorners.BottomRight) <> 0 Then path.AddArc(rc.Right - d, rc.Bottom - d, d, d, 0, 90) Else path.AddLine(rc.Right, rc.Bottom, rc.Right, rc.Bottom)
+        If (nCorners And CurveCorners.BottomLeft) <> 0 Then path.AddArc(rc.X, rc.Bottom - d, d, d, 90, 90) Else path.AddLine(rc.X, rc.Bottom, rc.X, rc.Bottom)
         path.CloseFigure()
         Return path
     End Function
