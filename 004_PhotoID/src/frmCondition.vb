@@ -97,12 +97,12 @@ Public Class frmCondition
             objElement.uProperties.ElementBorder = uImag.uProperties.ElementBorder
         ElseIf sType = "Came" Or sType = "Sign" Then
             If sType = "Came" Then objElement = New essiCam Else objElement = New essiSig
-            Dim uFace As essiPlaceholder = frm.Controls.Item(aResults(2))
-            objElement.uProperties.Location = uFace.uProperties.Location
-            objElement.uProperties.ElementSize = uFace.uProperties.ElementSize
-            objElement.uProperties.Angle = uFace.uProperties.Angle
-            objElement.uProperties.ElementBorder = uFace.uProperties.ElementBorder
-            objElement.uProperties.NamingLink = uFace.uProperties.NamingLink
+            Dim uPlaceholder As essiPlaceholder = frm.Controls.Item(aResults(2))
+            objElement.uProperties.Location = uPlaceholder.uProperties.Location
+            objElement.uProperties.ElementSize = uPlaceholder.uProperties.ElementSize
+            objElement.uProperties.Angle = uPlaceholder.uProperties.Angle
+            objElement.uProperties.ElementBorder = uPlaceholder.uProperties.ElementBorder
+            objElement.uProperties.NamingLink = uPlaceholder.uProperties.NamingLink
         ElseIf sType = "Rich" Then
             objElement = New essiRTB
             Dim uRTB As essiRTB = frm.Controls.Item(aResults(2))
