@@ -78,10 +78,10 @@ Module ODBCHelper
             ' Fill opens the closed connection and closes it again afterwards.
             myCommand.Fill(dstDBLoad)
 
-            For Each row2 As DataRow In dstDBLoad.Tables(0).Rows
+            For Each row As DataRow In dstDBLoad.Tables(0).Rows
                 ' Columns 1 and 2 of INFORMATION_SCHEMA.TABLES are TABLE_SCHEMA and TABLE_NAME,
                 ' which gives "schema.table".
-                Dim name As String = row2(1).ToString() & "." & row2(2).ToString()
+                Dim name As String = row(1).ToString() & "." & row(2).ToString()
                 lstTables.Add(name)
             Next
 
