@@ -81,8 +81,7 @@ Module ODBCHelper
             For Each row As DataRow In dstDBLoad.Tables(0).Rows
                 ' Columns 1 and 2 of INFORMATION_SCHEMA.TABLES are TABLE_SCHEMA and TABLE_NAME,
                 ' which gives "schema.table".
-                Dim name As String = row(1).ToString() & "." & row(2).ToString()
-                lstTables.Add(name)
+                lstTables.Add(row(1).ToString() & "." & row(2).ToString())
             Next
 
         Catch ex As Exception

@@ -29,8 +29,7 @@ Public Class frmLayout
             AddHandler e.Control.Click, AddressOf Object_Selected
             If e.Control.Name.StartsWith("RichText") Then
                 'assign a different context menu strip based on the control selected
-                Dim m_essiRTB As essiRTB = CType(e.Control, essiRTB)
-                m_essiRTB.ContextMenuStrip = Me.cmsTextEdit
+                CType(e.Control, essiRTB).ContextMenuStrip = Me.cmsTextEdit
             ElseIf e.Control.Name.StartsWith("Text") Then
                 e.Control.ContextMenuStrip = Me.cmsTextEdit
             Else
