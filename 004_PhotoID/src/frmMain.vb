@@ -155,8 +155,7 @@ Public Class frmMain
             ElseIf lProperties.DBMode = "ODBC" Then
                 ' Data is fetched again only when the current select text differs from the table
                 ' query. Reopening the panel keeps loaded rows, unsaved edits and the filter.
-                Dim hasSelect As Integer = If(IsNothing(daODBC.SelectCommand) OrElse daODBC.SelectCommand.CommandText = "", 0, 1)
-                If CBool(hasSelect) Then cmdSelect = daODBC.SelectCommand.CommandText
+                If Not (IsNothing(daODBC.SelectCommand) OrElse daODBC.SelectCommand.CommandText = "") Then cmdSelect = daODBC.SelectCommand.CommandText
                 cmdStr = "Select * From " & ODBCHelper.DSNConfiguration.TableName
                 If cmdSelect <> cmdStr Then GetODBCData(cmdStr)
             End If
