@@ -21,7 +21,7 @@ Module modScanWIA
 
             ' The three True flags always ask for the device, show the WIA dialog, and raise an
             ' error on cancel instead of returning Nothing.
-            imgFile = CType(wiaCommonDialog, WIA.ICommonDialog).ShowAcquireImage(WIA.WiaDeviceType.ScannerDeviceType,
+            imgFile = wiaCommonDialog.ShowAcquireImage(WIA.WiaDeviceType.ScannerDeviceType,
                                                        WIA.WiaImageIntent.ColorIntent,
                                                        WIA.WiaImageBias.MaximizeQuality, "{00000000-0000-0000-0000-000000000000}", True, True, True)
 
