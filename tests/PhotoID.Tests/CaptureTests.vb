@@ -3,7 +3,7 @@ Imports Mono.Data.Sqlite
 Imports System.Drawing.Imaging
 Imports System.Reflection
 
-' Issue 9: a photo (frmPic: file, camera, webcam, scanner; zoom, pan, accept) and a signature
+' A photo (frmPic: file, camera, webcam, scanner; zoom, pan, accept) and a signature
 ' (frmSig: pad, clear, file, cancel) taken for a record in issue mode; then the rules they rest on.
 <Collection("PhotoID")>
 Public Class CaptureTests

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Drawing2D
 Imports System.Reflection
 
-' Issue 6: the layout elements on the design faces, their handles and the menu's element
+' The layout elements on the design faces, their handles and the menu's element
 ' commands; then the rules they rest on (save/load of every kind, rotation, applied properties).
 <Collection("PhotoID")>
 Public Class ElementTests

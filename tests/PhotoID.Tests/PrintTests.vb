@@ -3,7 +3,7 @@ Imports System.Diagnostics
 Imports System.Drawing.Printing
 Imports System.Reflection
 
-' Issue 10: print a card, batch print, run a layout script; then the rules printing rests on.
+' Print a card, batch print, run a layout script; then the rules printing rests on.
 ' The ID printer is the CUPS queue "PDF" (printer-driver-cups-pdf), which writes ~/PDF/*.pdf.
 <Collection("PhotoID")>
 Public Class PrintTests

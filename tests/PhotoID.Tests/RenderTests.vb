@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Data
 
-' Issue 8: the selected record rendered onto the card in issue mode, and the element conditions
+' The selected record rendered onto the card in issue mode, and the element conditions
 ' written in frmCondition; then the rules they rest on.
 <Collection("PhotoID")>
 Public Class RenderTests

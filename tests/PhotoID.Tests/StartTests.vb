@@ -1,6 +1,6 @@
 Imports System.Diagnostics
 
-' Issue 5: the start (ending at the licence check), then behind it the main window, new, open,
+' The start (ending at the licence check), then behind it the main window, new, open,
 ' save, save as, workspace and settings; then the rules those jobs rest on.
 <Collection("PhotoID")>
 Public Class StartTests
