@@ -90,7 +90,7 @@ Public Class CaptureTests
         End Using
     End Function
 
-    Private Shared Function Hide(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+    Private Shared Function CallHidden(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return obj.GetType().GetMethod(name, Hidden).Invoke(obj, args)
     End Function
 
@@ -380,7 +380,7 @@ Public Class CaptureTests
                    frm.picCam.SizeMode = PictureBoxSizeMode.AutoSize
                    frm.picCam.Image = New Bitmap(c(0), c(1))
                    GetType(frmPic).GetField("dPicRatio", Hidden).SetValue(frm, frm.picCam.Width / frm.picCam.Height)
-                   Hide(frm, "fitImage")
+                   CallHidden(frm, "fitImage")
                    Assert.Equal(New Size(c(2), c(3)), frm.picCam.Size)
                Next
                frm.btnCancel.PerformClick()
@@ -422,7 +422,7 @@ Public Class CaptureTests
                        g.FillRectangle(Brushes.Black, 0, 0, 16, 16)
                        g.FillRectangle(New SolidBrush(Color.FromArgb(128, 128, 128)), 16, 0, 16, 16)
                    End Using
-                   Hide(frm, "SaveGIFWithNewColorTable", bmp, strFile)
+                   CallHidden(frm, "SaveGIFWithNewColorTable", bmp, strFile)
                End Using
            End Sub)
         Using gif As New Bitmap(strFile)
@@ -446,7 +446,7 @@ Public Class CaptureTests
         UI(Sub()
                For Each frm As Form In {New frmPic(), New frmSig()}
                    File.WriteAllText(gTempImg2, "old")
-                   Dim names = Enumerable.Range(0, 4).Select(Function(i) CStr(Hide(frm, "getTempFileName"))).ToArray()
+                   Dim names = Enumerable.Range(0, 4).Select(Function(i) CStr(CallHidden(frm, "getTempFileName"))).ToArray()
                    Assert.Equal({gTempImg1, gTempImg2, gTempImg3, gTempImg1}, names)
                    Assert.False(File.Exists(gTempImg2))
                    frm.Dispose()
