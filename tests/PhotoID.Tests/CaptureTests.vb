@@ -1,8 +1,3 @@
-Imports System.Data
-Imports Mono.Data.Sqlite
-Imports System.Drawing.Imaging
-Imports System.Reflection
-
 ' A photo (frmPic: file, camera, webcam, scanner; zoom, pan, accept) and a signature
 ' (frmSig: pad, clear, file, cancel) taken for a record in issue mode; then the rules they rest on.
 <Collection("PhotoID")>

@@ -1,7 +1,3 @@
-Imports System.Data
-Imports Mono.Data.Sqlite
-Imports System.Data.Odbc
-
 ' The data sources (None, Custom, ODBC) in frmDB and issue mode's data grid; then the
 ' rules those jobs rest on. The ODBC test needs the PostgreSQL DSN "PhotoID" that .ci defines.
 <Collection("PhotoID")>

@@ -1,7 +1,3 @@
-Imports System.ComponentModel
-Imports System.Drawing.Drawing2D
-Imports System.Reflection
-
 ' The layout elements on the design faces, their handles and the menu's element
 ' commands; then the rules they rest on (save/load of every kind, rotation, applied properties).
 <Collection("PhotoID")>

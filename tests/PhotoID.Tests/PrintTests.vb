@@ -1,8 +1,3 @@
-Imports System.ComponentModel
-Imports System.Diagnostics
-Imports System.Drawing.Printing
-Imports System.Reflection
-
 ' Print a card, batch print, run a layout script; then the rules printing rests on.
 ' The ID printer is the CUPS queue "PDF" (printer-driver-cups-pdf), which writes ~/PDF/*.pdf.
 <Collection("PhotoID")>

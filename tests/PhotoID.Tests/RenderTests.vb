@@ -1,6 +1,3 @@
-Imports System.ComponentModel
-Imports System.Data
-
 ' The selected record rendered onto the card in issue mode, and the element conditions
 ' written in frmCondition; then the rules they rest on.
 <Collection("PhotoID")>

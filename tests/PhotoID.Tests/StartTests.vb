@@ -1,5 +1,3 @@
-Imports System.Diagnostics
-
 ' The start (ending at the licence check), then behind it the main window, new, open,
 ' save, save as, workspace and settings; then the rules those jobs rest on.
 <Collection("PhotoID")>

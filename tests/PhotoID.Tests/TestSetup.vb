@@ -1,7 +1,3 @@
-Imports System.Collections.Concurrent
-Imports System.Runtime.ExceptionServices
-Imports System.Threading
-
 ' PhotoID's forms are VB default instances (frmMain, frmDB, frmOpen... through My.Forms), and VB
 ' keeps those per thread, while the modules' globals (gCurrLayout, gFormFront, g_xmlLayout...) are
 ' shared by all threads. So:
