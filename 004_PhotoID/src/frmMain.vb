@@ -226,17 +226,7 @@ Public Class frmMain
 
             ' DateTime columns are never filtered. They are also left out of cboFilterField when
             ' data loads.
-            If sType <> "System.DateTime" Then
-                ' Under Mono a view that the filter leaves empty, with the new-row line on, adds
-                ' rows without end: the line is off while the filter is set (also below).
-                gridDB1.AllowUserToAddRows = False
-                If lProperties.DBMode = "Custom" Then
-                    dsICustom.Tables(0).DefaultView.RowFilter = sFilter
-                ElseIf lProperties.DBMode = "ODBC" Then
-                    bsODBC.Filter = sFilter
-                End If
-                gridDB1.AllowUserToAddRows = True
-            End If
+            If sType <> "System.DateTime" Then SetGridFilter(sFilter)
             doRecordCount()
         Catch ex As Exception
 
@@ -323,13 +313,7 @@ Public Class frmMain
 
     Public Sub doDataFilter(sFilter As String)
         Try
-            gridDB1.AllowUserToAddRows = False
-            If lProperties.DBMode = "Custom" Then
-                dsICustom.Tables(0).DefaultView.RowFilter = sFilter
-            ElseIf lProperties.DBMode = "ODBC" Then
-                bsODBC.Filter = sFilter
-            End If
-            gridDB1.AllowUserToAddRows = True
+            SetGridFilter(sFilter)
             doRecordCount()
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -409,11 +393,19 @@ Public Class frmMain
     End Sub
 
     Private Sub ClearFilters()
+        SetGridFilter("")
+    End Sub
+
+    ''' <summary>
+    ''' Filters the grid's rows. Under Mono a view that the filter leaves empty, with the new-row
+    ''' line on, adds rows without end: the line is off while the filter is set.
+    ''' </summary>
+    Private Sub SetGridFilter(ByVal sFilter As String)
         gridDB1.AllowUserToAddRows = False
         If lProperties.DBMode = "Custom" Then
-            dsICustom.Tables(0).DefaultView.RowFilter = ""
+            dsICustom.Tables(0).DefaultView.RowFilter = sFilter
         ElseIf lProperties.DBMode = "ODBC" Then
-            bsODBC.Filter = ""
+            bsODBC.Filter = sFilter
         End If
         gridDB1.AllowUserToAddRows = True
     End Sub
