@@ -94,8 +94,12 @@ Module modLayout
 
             My.Computer.FileSystem.CopyDirectory(frmMain.tssWorkspace.Text & gCurrLayout & "_images", frmMain.tssWorkspace.Text & LayoutName & "_images", True)
             ' The images folder holds the custom database named after the layout (loadCustomFields),
-            ' and it is renamed to match; a layout without one has nothing to rename.
-            If File.Exists(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout) Then My.Computer.FileSystem.RenameFile(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout, LayoutName)
+            ' and it is renamed to match, in place of the replaced layout's own; a layout without one
+            ' has nothing to rename.
+            If File.Exists(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout) Then
+                File.Delete(frmMain.tssWorkspace.Text & LayoutName & "_images\" & LayoutName)
+                My.Computer.FileSystem.RenameFile(frmMain.tssWorkspace.Text & LayoutName & "_images\" & gCurrLayout, LayoutName)
+            End If
 
 
             ' The open forms, with their unsaved edits, are written to the new files first; the

@@ -111,7 +111,12 @@ Public Class StartTests
     Public Sub SaveAsCopiesLayoutAndImages_AsksBeforeReplacing()
         Dim data As String = Start()
         NewLayout("Card1")
+        Dim strCsv As String = Path.Combine(NewFolder(), "rows.csv")
+        File.WriteAllLines(strCsv, {"Name", "Ann"})
         UI(Sub()
+               ' Card1 has its own custom database, named Card1 in Card1_images.
+               DataPane.rbtnCustom.Checked = True
+               ImportTextFileEX(strCsv, "tblESSI")
                MainForm.WeltevelMenu1.btnSave.PerformClick()
                ' A layer added and not saved goes into the copy, not into the original.
                gFormFront.FaceSelected()
@@ -127,6 +132,9 @@ Public Class StartTests
         Assert.True(File.Exists(Layouts(data, "Card2_images", "me.bmp")))
         Assert.True(File.Exists(Layouts(data, "Card1.layout")))
 
+        ' Card2's copy of the database gains a record, then Card2 is saved over Card1.
+        File.WriteAllLines(strCsv, {"Name", "Bob"})
+        UI(Function() ImportTextFileEX(strCsv, "tblESSI"))
         Reply("No")
         UI(Sub()
                OnDialog(Typed("Card1"))
@@ -134,6 +142,23 @@ Public Class StartTests
            End Sub)
         Assert.Contains(Messages, Function(m) m.Contains("Do you want to replace?"))
         Assert.Equal("Card2", UI(Function() gCurrLayout))
+        Assert.DoesNotContain("Text1", File.ReadAllText(Layouts(data, "Card1.layout")))
+        Messages.Clear()
+        Reply("Yes")
+        UI(Sub()
+               OnDialog(Typed("Card1"))
+               MainForm.WeltevelMenu1.btnSaveAs.PerformClick()
+           End Sub)
+        Assert.DoesNotContain("Rename layout failed!", Messages)
+        Assert.Contains("Card1 successfully saved.", Messages)
+        Assert.Equal("Card1", UI(Function() gCurrLayout))
+        Assert.Contains("Text1", File.ReadAllText(Layouts(data, "Card1.layout")))
+        Assert.False(File.Exists(Layouts(data, "Card1_images", "Card2")))
+        Dim dt As New DataTable
+        Using da As New SqliteDataAdapter("SELECT * FROM tblESSI", "Data Source=" & Layouts(data, "Card1_images", "Card1"))
+            da.Fill(dt)
+        End Using
+        Assert.Equal(2, dt.Rows.Count)
     End Sub
 
     <Fact>
